@@ -1,0 +1,9 @@
+''' <summary>
+''' Auto is declared first, so it is the value 0 and the value any unset field of this type holds.
+''' </summary>
+Public Enum NatTransferModel
+    Auto
+    Desable
+    Enable
+
+End Enum

@@ -1,0 +1,4 @@
+Partial Public Class About
+    Inherits System.Web.UI.Page
+
+End Class

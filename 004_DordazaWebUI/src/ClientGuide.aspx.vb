@@ -1,0 +1,4 @@
+Partial Public Class ClientGuide
+    Inherits System.Web.UI.Page
+
+End Class

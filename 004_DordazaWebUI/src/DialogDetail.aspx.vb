@@ -1,0 +1,11 @@
+Public Class DialogDetail
+    Inherits System.Web.UI.Page
+
+    ''' <summary>
+    ''' Runs on every request, postbacks included, and sets no controls.
+    ''' </summary>
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+
+    End Sub
+
+End Class

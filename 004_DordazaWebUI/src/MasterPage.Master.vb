@@ -1,0 +1,4 @@
+Partial Public Class MasterPage
+    Inherits System.Web.UI.MasterPage
+
+End Class

@@ -1,0 +1,10 @@
+Imports Dordaza.Sip.Common
+Imports Dordaza.WebSite.Client
+
+Partial Public Class CopyRight
+    Inherits System.Web.UI.Page
+
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+
+    End Sub
+End Class

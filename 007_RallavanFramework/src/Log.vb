@@ -1,0 +1,55 @@
+Imports System.Text
+
+Public Class Log
+    Private Shared Function FormatException(ByVal ex As Exception, Optional ByVal catchInfo As String = "") As String
+        Dim sb As StringBuilder = New StringBuilder()
+
+        ' Len of Nothing is 0, so a missing catchInfo adds no header line.
+        If Len(catchInfo) <> 0 Then
+            sb.Append(catchInfo).Append(vbCrLf)
+        End If
+
+        ' The stack trace is empty for an exception that was never thrown, so the text then ends
+        ' with a line break.
+        Dim sErr As String = sb.Append(ex.Message).Append(vbCrLf).Append(ex.StackTrace).ToString()
+
+        sb = Nothing
+
+        Return sErr
+    End Function
+
+    Public Shared Sub LogError(ByVal message As String)
+        My.Application.Log.WriteEntry(message, TraceEventType.Error)
+
+    End Sub
+
+    Public Shared Sub LogError(ByVal message As String, ByVal ex As Exception)
+        ' ex must not be Nothing, because FormatException reads its Message.
+        Dim err As String = message + " " + FormatException(ex)
+
+        My.Application.Log.WriteEntry(err, TraceEventType.Error)
+    End Sub
+
+    Public Shared Sub LogError(ByVal ex As Exception)
+        Dim err As String = FormatException(ex)
+
+        My.Application.Log.WriteEntry(err, TraceEventType.Error)
+    End Sub
+
+    Public Overloads Shared Sub Information(ByVal message As String)
+        My.Application.Log.WriteEntry(message, TraceEventType.Information)
+    End Sub
+
+    Public Overloads Shared Sub Information(ByVal format As String, ByVal arg0 As Object)
+        ' String.Format throws if format names an index beyond the given arguments.
+        Information(String.Format(format, arg0))
+    End Sub
+
+    Public Overloads Shared Sub Information(ByVal format As String, ByVal arg0 As Object, ByVal arg1 As Object)
+        Information(String.Format(format, arg0, arg1))
+    End Sub
+
+    Public Overloads Shared Sub Information(ByVal format As String, ByVal arg0 As Object, ByVal arg1 As Object, ByVal arg2 As Object)
+        Information(String.Format(format, arg0, arg1, arg2))
+    End Sub
+End Class

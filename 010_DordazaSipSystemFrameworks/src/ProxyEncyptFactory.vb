@@ -1,0 +1,30 @@
+Imports System.Configuration
+Imports System.IO
+Public Class ProxyEncyptFactory
+ Private Shared _SipMessageEncrypt As ProxyEncrypt
+ Private Shared _SipMediaEncrypt As ProxyEncrypt
+ Shared Sub New()
+  Dim _SipMessageKey As String = ""
+  Dim _RtpMediaKey As String = ""
+  Dim RtpMediaWhiteIplistFileName As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "MediaWriteIpList.xml")
+  Dim SipMessageWhiteIplistFileName As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "MessageWriteIpList.xml")
+  Dim RtpMediaWhiteIpList As WhiteIpListXml = Nothing
+  Dim SipMessageWhiteIpList As WhiteIpListXml = Nothing
+  Try
+   _SipMessageKey = ConfigurationManager.AppSettings("SipMessageKey")
+   _RtpMediaKey = ConfigurationManager.AppSettings("RtpMediaKey")
+   RtpMediaWhiteIpList = New WhiteIpListXml(RtpMediaWhiteIplistFileName)
+   SipMessageWhiteIpList = New WhiteIpListXml(SipMessageWhiteIplistFileName)
+  Catch ex As Exception
+
+  End Try
+  _SipMessageEncrypt = New ProxyEncrypt(_SipMessageKey, SipMessageWhiteIpList)
+  _SipMediaEncrypt = New ProxyEncrypt(_RtpMediaKey, RtpMediaWhiteIpList)
+ End Sub
+ Public Shared Function GetSipMessageEncryptInstance() As ProxyEncrypt
+  Return _SipMessageEncrypt
+ End Function
+ Public Shared Function GetSipMediaEncryptInstance() As ProxyEncrypt
+  Return _SipMediaEncrypt
+ End Function
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' Carries the SessionId this start response refers to.
+''' </summary>
+Public Class AccountingStartResponseData
+    Public SessionId As String
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' Anything carrying a RatePstnGroupId that callers may both read and assign.
+''' </summary>
+Public Interface IRatePstnGroup
+    Property RatePstnGroupId() As Integer
+End Interface

@@ -1,0 +1,150 @@
+Imports System.Collections.Generic
+Imports System.Net
+Imports Dordaza.Sip.SystemFrameworks
+
+''' <summary>
+''' Process-wide pool of RTP/RTCP channel pairs. All callers share the one instance through the
+''' shared members below.
+''' </summary>
+Public Class RtpChannelManager
+
+#Region "单例"
+    Private Shared _manager As New RtpChannelManager
+    Private Shared _IsInit As Boolean = False
+    Private Shared _IsUPnP As Boolean = False
+
+
+    ''' <summary>
+    ''' Runs once until Release clears _IsInit. A repeat call with another size is ignored.
+    ''' </summary>
+    Public Shared Sub Init(ByVal portPoolNum As Integer)
+        If (Not _IsInit) Then
+            _manager.InitializeInternal(portPoolNum)
+            _IsInit = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The package is re-initialized before it is queued again. If that throws, it is logged
+    ''' and dropped from the pool.
+    ''' </summary>
+    Public Shared Sub Recycle(ByVal package As RtpChannelPackage)
+        _manager.RecycleChannel(package)
+
+    End Sub
+
+
+    Public Shared Function GetRtpPackage() As RtpChannelPackage
+        Return _manager.GetRtpChannels
+    End Function
+
+#End Region
+
+    Private _lock As New Object
+    Private _queue As Queue(Of Dordaza.RTP.Proxy.RtpChannelPackage)
+
+    Private Sub New()
+
+    End Sub
+
+
+    Public Sub RecycleChannel( _
+            ByVal package As Dordaza.RTP.Proxy.RtpChannelPackage)
+        SyncLock (_lock)
+            Try
+                package.Init()
+                _queue.Enqueue(package)
+            Catch ex As Exception
+                Log.LogError(ex)
+            End Try
+        End SyncLock
+
+        If _IsUPnP Then
+            Try
+            Catch ex As Exception
+                Log.LogError(ex)
+            End Try
+        End If
+    End Sub
+
+
+    ''' <summary>
+    ''' The lock covers only the dequeue. When the pool is empty, a new package is built outside
+    ''' the lock, so the pool grows instead of failing.
+    ''' </summary>
+    Public Function GetRtpChannels() As RtpChannelPackage
+        Dim package As RtpChannelPackage = Nothing
+        SyncLock _lock
+            If (_queue.Count > 0) Then
+                package = _queue.Dequeue
+            End If
+        End SyncLock
+
+        If package Is Nothing Then
+            package = CreateRtpChannelPackage()
+        End If
+
+        If _IsUPnP Then
+            Try
+            Catch ex As Exception
+                Log.LogError(ex)
+            End Try
+        End If
+
+        Return package
+    End Function
+
+    Private Function CreateRtpChannelPackage() As RtpChannelPackage
+        Dim info As New Dordaza.RTP.Proxy.RtpChannelPackage
+        ' RTP takes the port and RTCP the next one. For example, port 20000 gives RTP 20000
+        ' and RTCP 20001, and LocalEndPoint carries 20000.
+        Dim port As Integer = PortManager.GetPort()
+        Dim RTPChannel As New Dordaza.RTP.Proxy.RtpChannel(RtpRuntime.PublicIP, port)
+        Dim RTCPChannel As New Dordaza.RTP.Proxy.RtpChannel(RtpRuntime.PublicIP, port + 1)
+        info.RtpChannel = RTPChannel
+        info.Rtcpchannel = RTCPChannel
+        info.LocalEndPoint = New IPEndPoint(RtpRuntime.PublicIP, port)
+        Return info
+    End Function
+
+    ''' <summary>
+    ''' PortManager must be initialized before any package is built. A package whose channel
+    ''' Init throws is not queued, so the pool can hold fewer than portPoolNum. A count of zero
+    ''' or less leaves it empty.
+    ''' </summary>
+    Public Sub InitializeInternal(ByVal portPoolNum As Integer)
+        PortManager.Init()
+
+        _queue = New Queue(Of Dordaza.RTP.Proxy.RtpChannelPackage)
+        For index As Integer = 0 To portPoolNum - 1
+            Dim package As RtpChannelPackage = CreateRtpChannelPackage()
+            SyncLock _lock
+                Try
+                    package.Rtcpchannel.Init()
+                    package.RtpChannel.Init()
+                    _queue.Enqueue(package)
+                Catch ex As Exception
+                    Log.LogError(ex)
+                End Try
+            End SyncLock
+        Next
+    End Sub
+
+    Public Shared Sub Release()
+        _manager.ReleaseInternal()
+    End Sub
+
+    ''' <summary>
+    ''' Only packages sitting in the pool stop listening; ones handed out are untouched.
+    ''' Clearing _IsInit lets Init build the pool again.
+    ''' </summary>
+    Public Sub ReleaseInternal()
+        Dim array As New List(Of Dordaza.RTP.Proxy.RtpChannelPackage)(_queue.ToArray)
+        For Each item As Dordaza.RTP.Proxy.RtpChannelPackage In array
+            item.RtpChannel.StopListening()
+            item.Rtcpchannel.StopListening()
+        Next
+        _queue.Clear()
+        _IsInit = False
+    End Sub
+End Class
