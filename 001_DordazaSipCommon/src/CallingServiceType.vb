@@ -7,4 +7,9 @@ Public Enum CallingServiceType
     DomesticPSTN = 1
     InternationalPSTN = 2
     Unknown = 500
+    ' Names the HSS accounting records use for DomesticPSTN, InternationalPSTN, SipDomain and Unknown.
+    usage = 1
+    balance = 2
+    fee = 3
+    err = 500
 End Enum

@@ -9,4 +9,14 @@ Public Enum CallingType
     [AS] = 3
     AnonymousSipUser = 4
     Unknown = -1
+    ' Names the web client uses for SipUser, InboundDomain, OutboundDomain and AS.
+    User = 0
+    Enterprise = 1
+    [Operator] = 2
+    Road = 3
+    ' Names the HSS accounting records use for their codes 1 to 4.
+    Method = 1
+    [Get] = 2
+    Subscribe = 3
+    [Let] = 4
 End Enum

@@ -7,4 +7,11 @@ Public Enum CallingWay
 
     Called
 
+    ' Names the HSS accounting records use for Caller and Called.
+    Consumption = 0
+    Receive = 1
+
+    ' No direction: calls made and received.
+    NoAppoint = 2
+
 End Enum

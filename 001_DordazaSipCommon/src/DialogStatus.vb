@@ -13,4 +13,6 @@ Public Enum DialogStatus
 
     Terminated
 
+    Connected = Confirmed
+
 End Enum

@@ -7,4 +7,7 @@ Public Enum ExternIPModeType
     StaticExternalIP = 2
     UPnPExternalIP = 3
     NullExternalIP = 4
+    AutoCheck = DynamicExternIP
+    [Static] = StaticExternalIP
+    UPnP = UPnPExternalIP
 End Enum

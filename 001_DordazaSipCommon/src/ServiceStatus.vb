@@ -7,4 +7,7 @@ Public Enum ServiceStatus
 
     Close
 
+    StartUp = Running
+    [Stop] = Close
+
 End Enum

@@ -7,4 +7,9 @@ Public Enum SipUserStatus
     Paused
 
     Actived
+
+    Active = Actived
+    ' Valid and InValid name Actived and Paused where the web client maps a Boolean status.
+    Valid = Actived
+    InValid = Paused
 End Enum

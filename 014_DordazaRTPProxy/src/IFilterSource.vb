@@ -18,3 +18,7 @@ Public Interface ITransmitSource
 
     ReadOnly Property SourceIPEndPoint() As IPEndPoint
 End Interface
+
+Public Interface IMediaFilter
+    Inherits IFilterSource, ITransmitSource
+End Interface

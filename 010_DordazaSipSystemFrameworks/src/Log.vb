@@ -36,6 +36,18 @@ Public Class Log
         My.Application.Log.WriteEntry(err, TraceEventType.Error)
     End Sub
 
+    Public Shared Sub WriteEntry(ByVal message As String, ByVal type As TraceEventType)
+        My.Application.Log.WriteEntry(message, type)
+    End Sub
+
+    Public Shared Sub WriteEntry(ByVal message As String, ByVal type As TraceEventType, ByVal id As Integer)
+        My.Application.Log.WriteEntry(message, type, id)
+    End Sub
+
+    Public Shared Sub WriteException(ByVal ex As Exception)
+        My.Application.Log.WriteException(ex)
+    End Sub
+
     Public Overloads Shared Sub Information(ByVal message As String)
         My.Application.Log.WriteEntry(message, TraceEventType.Information)
     End Sub
