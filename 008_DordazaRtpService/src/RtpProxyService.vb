@@ -16,6 +16,7 @@ Public Class RtpProxyService
         Catch ex As Exception
             Log.LogError(ex)
         End Try
+        IO.Directory.CreateDirectory("Store")
         _rtpProxySystem = New RtpProxySystem(New RtpProxyServer)
         ' Clients reach the proxy at URI "RtpProxySystem"; the ObjRef is kept for Stop.
         _objRef = Runtime.Remoting.RemotingServices.Marshal(_rtpProxySystem, "RtpProxySystem")

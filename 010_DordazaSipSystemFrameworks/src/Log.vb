@@ -1,6 +1,9 @@
 Imports System.Text
 
 Public Class Log
+    ' My.Application is per thread; one instance keeps every thread on one log file.
+    Private Shared ReadOnly _log As Logging.Log = My.Application.Log
+
     Private Shared Function FormatException(ByVal ex As Exception, Optional ByVal catchInfo As String = "") As String
         Dim sb As StringBuilder = New StringBuilder()
 
@@ -19,7 +22,7 @@ Public Class Log
     End Function
 
     Public Shared Sub LogError(ByVal message As String)
-        My.Application.Log.WriteEntry(message, TraceEventType.Error)
+        _log.WriteEntry(message, TraceEventType.Error)
 
     End Sub
 
@@ -27,29 +30,29 @@ Public Class Log
         ' ex must not be Nothing, because FormatException reads its Message.
         Dim err As String = message + " " + FormatException(ex)
 
-        My.Application.Log.WriteEntry(err, TraceEventType.Error)
+        _log.WriteEntry(err, TraceEventType.Error)
     End Sub
 
     Public Shared Sub LogError(ByVal ex As Exception)
         Dim err As String = FormatException(ex)
 
-        My.Application.Log.WriteEntry(err, TraceEventType.Error)
+        _log.WriteEntry(err, TraceEventType.Error)
     End Sub
 
     Public Shared Sub WriteEntry(ByVal message As String, ByVal type As TraceEventType)
-        My.Application.Log.WriteEntry(message, type)
+        _log.WriteEntry(message, type)
     End Sub
 
     Public Shared Sub WriteEntry(ByVal message As String, ByVal type As TraceEventType, ByVal id As Integer)
-        My.Application.Log.WriteEntry(message, type, id)
+        _log.WriteEntry(message, type, id)
     End Sub
 
     Public Shared Sub WriteException(ByVal ex As Exception)
-        My.Application.Log.WriteException(ex)
+        _log.WriteException(ex)
     End Sub
 
     Public Overloads Shared Sub Information(ByVal message As String)
-        My.Application.Log.WriteEntry(message, TraceEventType.Information)
+        _log.WriteEntry(message, TraceEventType.Information)
     End Sub
 
     Public Overloads Shared Sub Information(ByVal format As String, ByVal arg0 As Object)

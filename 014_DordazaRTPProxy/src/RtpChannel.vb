@@ -67,7 +67,11 @@ Public Class RtpChannel
         Dim outValue As Byte()
         inValue = New Byte() {Convert.ToByte(False)}
         outValue = Nothing
-        m_udpRtpListener.Client.IOControl(-1744830452, inValue, outValue)
+        Try
+            m_udpRtpListener.Client.IOControl(-1744830452, inValue, outValue)
+        Catch ex As SocketException
+            ' SIO_UDP_CONNRESET exists on Windows only; elsewhere the channel works without it.
+        End Try
         m_udpRtpListener.BeginReceive(m_receiveCallBack, Me)
         Init()
     End Sub

@@ -104,6 +104,7 @@ Public Class RtpProxyServer
 
     Public Property MaxPort() As Integer Implements IRtpProxyControl.MaxPort
         Get
+            Return RtpRuntime.MaxPort
 
         End Get
         Set(ByVal value As Integer)
@@ -113,6 +114,7 @@ Public Class RtpProxyServer
 
     Public Property MinPort() As Integer Implements IRtpProxyControl.MinPort
         Get
+            Return RtpRuntime.MinPort
 
         End Get
         Set(ByVal value As Integer)
