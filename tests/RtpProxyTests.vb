@@ -6,6 +6,8 @@ Imports Dordaza.RTP.Common
 Imports Dordaza.Rtp.Service
 Imports Xunit
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The relay service published in this process on 127.0.0.1 as its host does, and reached as the
 ''' SIP server reaches it: a Remoting proxy of IRtpProxyControl.

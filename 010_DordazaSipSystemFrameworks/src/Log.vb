@@ -4,6 +4,11 @@ Public Class Log
     ' My.Application is per thread; one instance keeps every thread on one log file.
     Private Shared ReadOnly _log As Logging.Log = My.Application.Log
 
+    Shared Sub New()
+        ' Under Mono the file log is not flushed when the program ends.
+        _log.DefaultFileLogWriter.AutoFlush = True
+    End Sub
+
     Private Shared Function FormatException(ByVal ex As Exception, Optional ByVal catchInfo As String = "") As String
         Dim sb As StringBuilder = New StringBuilder()
 
