@@ -1,6 +1,7 @@
 ''' <summary>
 ''' Add stamps each session with a zero-based Order equal to its list position and makes it Current.
 ''' </summary>
+<Serializable()> _
 Public Class HistoryCallingSessions
     Private _list As IList(Of CallingSession)
     Private _id As Guid

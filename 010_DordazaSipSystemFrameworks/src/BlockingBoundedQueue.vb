@@ -31,6 +31,7 @@ Public Class BlockingBoundedQueue(Of T)
   Finally
    m_mutex.ReleaseMutex()
   End Try
+  m_producerSemaphore.Release()
   Return item
  End Function
 End Class

@@ -9,12 +9,12 @@ Public Class SoapBody
         Dim _s As New Xml.XmlDocument()
         _s.AppendChild(_s.CreateXmlDeclaration("1.0", "utf-8", Nothing))
         Dim _sEnvelope As Xml.XmlNode = _s.CreateElement("s", "Envelope", "http://schemas.xmlsoap.org/soap/envelope/")
-        Dim _s_encodingStyle As Xml.XmlAttribute = _s.CreateAttribute("s", "encodingStyle", Nothing)
+        Dim _s_encodingStyle As Xml.XmlAttribute = _s.CreateAttribute("s", "encodingStyle", "http://schemas.xmlsoap.org/soap/envelope/")
         _s_encodingStyle.Value = "http://schemas.xmlsoap.org/soap/encoding/"
         _sEnvelope.Attributes.Append(_s_encodingStyle)
         _s.AppendChild(_sEnvelope)
 
-        Dim bodyElement As Xml.XmlElement = _s.CreateElement("s", "Body", Nothing)
+        Dim bodyElement As Xml.XmlElement = _s.CreateElement("s", "Body", "http://schemas.xmlsoap.org/soap/envelope/")
         _sEnvelope.AppendChild(bodyElement)
 
         Me._body = bodyElement
