@@ -20,7 +20,7 @@ Partial Public Class OffLineActive_aspx
             Try
                 ' The worker starts only if it is stopped. A start error replaces the success
                 ' text, while activation still stands.
-                If cc.GetServiceStatus = ServiceStatus.Stop Then
+                If cc.GetServiceStatus = Sip.Common.ServiceStatus.Stop Then
                     cc.StartListen()
                 End If
             Catch ex As Exception

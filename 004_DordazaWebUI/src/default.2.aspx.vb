@@ -23,7 +23,7 @@ Partial Public Class RegisterGate
                 ' StartListen runs only when the service reports Stop. A failure here replaces the
                 ' success text with the error, but activation has already succeeded, so Button1 is
                 ' still disabled.
-                If proxy.GetServiceStatus = ServiceStatus.Stop Then
+                If proxy.GetServiceStatus = Sip.Common.ServiceStatus.Stop Then
                     proxy.StartListen()
                 End If
             Catch ex As Exception

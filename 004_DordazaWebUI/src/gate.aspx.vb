@@ -21,7 +21,7 @@ Partial Public Class gate
                     ' The worker starts only after a successful activation and only if it is
                     ' stopped. A start failure replaces the success text, but activation still
                     ' stands.
-                    If cc.GetServiceStatus = ServiceStatus.Stop Then
+                    If cc.GetServiceStatus = Sip.Common.ServiceStatus.Stop Then
                         cc.StartListen()
                     End If
                 Catch ex As Exception
