@@ -1,6 +1,7 @@
 ''' <summary>
 ''' One charge or refund entry on an account.
 ''' </summary>
+<Serializable()> _
 Public Class ChargeLogItem
 
     Public Sub New()
