@@ -8,4 +8,14 @@ Partial Public Class ChangeLogList
 
     End Sub
 
+    ''' <summary>
+    ''' The log from the day chosen in the three lists until now. Mono binds the Nothing that
+    ''' GetChangeLog returns for an unknown user as one empty row, so such a select is cancelled.
+    ''' </summary>
+    Protected Sub ObjectDataSource1_Selecting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.ObjectDataSourceSelectingEventArgs) Handles ObjectDataSource1.Selecting
+        e.InputParameters("startDate") = New Date(CInt(ddYear.SelectedValue), CInt(ddMonth.SelectedValue), CInt(ddDay.SelectedValue))
+        e.InputParameters("endDate") = Now
+        e.Cancel = Dordaza.WebSite.Client.SipUser.GetUser(txtUserName.Text.Trim()) Is Nothing
+    End Sub
+
 End Class
