@@ -71,8 +71,9 @@ Public Class SiteClient
             form(name.Groups(1).Value) = If(type = "checkbox", "on", WebUtility.HtmlDecode(Regex.Match(input.Value, "value=""([^""]*)""").Groups(1).Value))
         Next
         For Each selectList As Match In Regex.Matches(Html, "<select name=""([^""]+)""[^>]*>(.*?)</select>", RegexOptions.Singleline)
-            Dim selected As Match = Regex.Match(selectList.Groups(2).Value, "<option selected=""selected"" value=""([^""]*)""|<option value=""([^""]*)""")
-            form(selectList.Groups(1).Value) = selected.Groups(1).Value & selected.Groups(2).Value
+            Dim selected As Match = Regex.Match(selectList.Groups(2).Value, "<option selected=""selected"" value=""([^""]*)""")
+            If Not selected.Success Then selected = Regex.Match(selectList.Groups(2).Value, "<option value=""([^""]*)""")
+            form(selectList.Groups(1).Value) = selected.Groups(1).Value
         Next
         For Each field As KeyValuePair(Of String, String) In fields
             form(field.Key) = field.Value
@@ -124,5 +125,34 @@ Public Class SiteClient
         Dim input As Match = Regex.Match(Html, "<input[^>]*id=""" & Regex.Escape(id) & """[^>]*>")
         If Not input.Success Then Return Nothing
         Return WebUtility.HtmlDecode(Regex.Match(input.Value, "value=""([^""]*)""").Groups(1).Value)
+    End Function
+
+    ''' <summary>
+    ''' The name of the input that shows this value (as in a grid row being edited).
+    ''' </summary>
+    Public Function InputNamed(ByVal value As String) As String
+        Return Regex.Match(Html, "<input[^>]*value=""" & Regex.Escape(value) & """[^>]*name=""([^""]+)""").Groups(1).Value
+    End Function
+
+    ''' <summary>
+    ''' Clicks the first link with this text: posts the form with the link's postback target and
+    ''' argument, and the fields given.
+    ''' </summary>
+    Public Function ClickLink(ByVal text As String, Optional ByVal fields As IDictionary(Of String, String) = Nothing) As String
+        Dim link As Match = Regex.Match(Html, "__doPostBack\(&#39;([^&]+)&#39;,&#39;([^&]*)&#39;\)""[^>]*>" & Regex.Escape(text) & "<")
+        Dim form As New Dictionary(Of String, String) From {{"__EVENTTARGET", link.Groups(1).Value}, {"__EVENTARGUMENT", link.Groups(2).Value}}
+        If fields IsNot Nothing Then
+            For Each field As KeyValuePair(Of String, String) In fields
+                form(field.Key) = field.Value
+            Next
+        End If
+        Return Post(form)
+    End Function
+
+    ''' <summary>
+    ''' The names of the page's text inputs, in order.
+    ''' </summary>
+    Public Function TextInputs() As String()
+        Return Regex.Matches(Html, "<input type=""text""[^>]*name=""([^""]+)""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
     End Function
 End Class

@@ -138,4 +138,180 @@ Public Class SiteTests
         Assert.Contains("<td>25.5</td>", browser.Html)
         Assert.Contains("<td>lena</td>", browser.Html)
     End Sub
+
+    ''' <summary>
+    ''' A grid's command link (Edit$0, Update$0, Delete$0...), as its postback sends it.
+    ''' </summary>
+    Private Shared Sub GridCommand(ByVal browser As SiteClient, ByVal grid As String, ByVal command As String)
+        browser.Post(Fields("__EVENTTARGET", grid, "__EVENTARGUMENT", command))
+    End Sub
+
+    <Fact>
+    Public Sub RatesAreAddedListedEditedAndDeleted()
+        Dim browser As SiteClient = SiteClient.SignedIn()
+        browser.Get("AddPstnRate.aspx")
+        browser.Post(Fields(P & "FormView1$txtPrefix", "0044", P & "FormView1$txtLocation", "UK", P & "FormView1$txtUnitPrice", "0.3", P & "FormView1$txtUnit", "60", P & "FormView1$InsertButton", "Add"))
+        Assert.Equal("Saved successfully.", browser.Text("ctl00_mainContent_lblMessage"))
+        Assert.Contains("<td>0044</td>", browser.Get("PstnRateList.aspx"))
+        GridCommand(browser, P & "GridView1", "Edit$0")
+        browser.ClickLink("Update", Fields(browser.InputNamed("UK"), "United Kingdom"))
+        Assert.Contains("<td>United Kingdom</td>", browser.Get("PstnRateList.aspx"))
+        GridCommand(browser, P & "GridView1", "Delete$0")
+        Assert.DoesNotContain("0044", browser.Get("PstnRateList.aspx"))
+    End Sub
+
+    <Fact>
+    Public Sub RoutesAndIncomingDomainsAreAddedEditedAndDeleted()
+        Dim browser As SiteClient = SiteClient.SignedIn()
+        browser.Get("AddOutBoundDomain.aspx")
+        browser.Post(Fields(P & "FormView1$txtMatch", "^00", P & "FormView1$txtRequestLine", "sip:$1@gw", P & "FormView1$txtServer", "sip:gw.example", P & "FormView1$InsertButton", "Add"))
+        Assert.Equal("Saved successfully.", browser.Text("ctl00_mainContent_lblMessage"))
+        browser.Get("Routing.aspx")
+        GridCommand(browser, P & "GridView1", "Edit$0")
+        browser.ClickLink("Update", Fields(browser.InputNamed("sip:gw.example"), "sip:gw2.example"))
+        Assert.Contains("<td>sip:gw2.example</td>", browser.Get("Routing.aspx"))
+        GridCommand(browser, P & "GridView1", "Delete$0")
+        Assert.DoesNotContain("gw2.example", browser.Get("Routing.aspx"))
+
+        browser.Get("AddIncomingDomain.aspx")
+        browser.Post(Fields(P & "FormView1$txtUserName", "trunk1", P & "FormView1$txtServerDomain", "carrier.example", P & "FormView1$InsertButton", "Add"))
+        Assert.Equal("Saved successfully.", browser.Text("ctl00_mainContent_lblMessage"))
+        browser.Get("incomingdomain.aspx")
+        GridCommand(browser, P & "GridView1", "Edit$0")
+        browser.ClickLink("Update", Fields(browser.InputNamed("carrier.example"), "carrier2.example"))
+        Assert.Contains("<td>carrier2.example</td>", browser.Get("incomingdomain.aspx"))
+        GridCommand(browser, P & "GridView1", "Delete$0")
+        Assert.DoesNotContain("trunk1", browser.Get("incomingdomain.aspx"))
+    End Sub
+
+    <Fact>
+    Public Sub RegistrationsAndCallsAreListedAndACallIsDisconnected()
+        Dim browser As SiteClient = SiteClient.SignedIn()
+        browser.Get("OnlineUser.aspx")
+        Assert.Contains("<td>alice</td>", browser.Html)
+        Assert.Contains("<td>carol</td>", browser.Html)
+        browser.Get("DialogDetail.aspx?LocalKey=7")
+        Assert.Equal("alice", browser.Text("ctl00_mainContent_FormView1_lblCallerId"))
+        browser.Get("OnlineDialog.aspx")
+        Assert.Contains(">call-7@127.0.0.1</a>", browser.Html)
+        browser.ClickLink("Disconnect")
+        Assert.DoesNotContain("call-7@127.0.0.1", browser.Get("OnlineDialog.aspx"))
+    End Sub
+
+    Private Shared Function Rows(ByVal html As String) As Integer
+        Return System.Text.RegularExpressions.Regex.Matches(html, "<tr>\s*<td>").Count
+    End Function
+
+    <Fact>
+    Public Sub CallRecordsAreShownByDayMonthAndUser()
+        Dim browser As SiteClient = SiteClient.SignedIn()
+        browser.Get("UserCdrByDay.aspx")
+        browser.Post(Fields(P & "ddYear", "2026", P & "ddMonth", "11", P & "ddDay", "3", P & "Button7", "Show"))
+        Assert.Equal(2, Rows(browser.Html))
+        browser.Get("UserCdrByMonth.aspx")
+        browser.Post(Fields(P & "ddYear", "2026", P & "ddMonth", "11", P & "Button7", "Show"))
+        Assert.Equal(3, Rows(browser.Html))
+        browser.Get("UserCdrByMonthAndUsername.aspx")
+        browser.Post(Fields(P & "ddCallingType", "0", P & "txtUserName", "alice", P & "ddYear", "2026", P & "ddMonth", "11", P & "Button7", "Show"))
+        Assert.Equal(2, Rows(browser.Html))
+        browser.Get("UserCdrByDayAndUserName.aspx")
+        browser.Post(Fields(P & "ddCallingType", "0", P & "txtUserName", "alice", P & "ddYear", "2026", P & "ddMonth", "11", P & "ddDay", "20", P & "Button7", "Show"))
+        Assert.Contains("<td>0105551234</td>", browser.Html)
+        Assert.Equal(1, Rows(browser.Html))
+        Assert.Contains("<td>0105551234</td>", browser.Get("CdrList.aspx"))
+
+        browser.Get("UserCallDetailSeach.aspx")
+        browser.Post(Fields(P & "txtUserName", "nobody", P & "btnSearchDetail", "Search"))
+        Assert.Equal("错误:该用户名不存在", browser.Text("ctl00_mainContent_lblMessage"))
+        browser.Post(Fields(P & "txtUserName", "alice", P & "btnSearchDetail", "Search"))
+        Assert.StartsWith("UserCallDetailDisplay.aspx?UserId=1001&", browser.Location)
+        browser.Get("UserCallDetailDisplay.aspx?UserId=1001&startTime=" & Uri.EscapeDataString(New Date(2026, 11, 1).ToString()) & "&stopTime=" & Uri.EscapeDataString(New Date(2026, 12, 1).ToString()))
+        Assert.Equal(3, Rows(browser.Html))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteCdrRemovesTheRecordsBeforeTheDay()
+        Dim browser As SiteClient = SiteClient.SignedIn()
+        Dim group As SipUserGroup = SipUserGroup.GetUserGroupByPublic()
+        Dim details As New UserCallDetails()
+        Assert.Single(details.GetUserGroupCdr(group.Id, New Date(2025, 1, 1), New Date(2026, 1, 1)))
+        browser.Get("DeleteCDR.aspx")
+        browser.Post(Fields(P & "ddYear", "2026", P & "ddMonth", "1", P & "ddDay", "1", P & "Button7", "Delete"))
+        Assert.Equal("操作成功!", browser.Text("ctl00_mainContent_lblMessage"))
+        Assert.Empty(details.GetUserGroupCdr(group.Id, New Date(2025, 1, 1), New Date(2026, 1, 1)))
+        Assert.Equal(3, details.GetUserGroupCdr(group.Id, New Date(2026, 1, 1), New Date(2027, 1, 1)).Count)
+    End Sub
+
+    <Fact>
+    Public Sub MessagesAreSentToOneUserAndToAll()
+        Dim browser As SiteClient = SiteClient.SignedIn()
+        browser.Get("MessageTest.aspx")
+        browser.Post(Fields("txtCallee", "alice", "txtMessageContent", "hi alice", "Button1", "Send to the user"))
+        Assert.Matches("^[0-9a-f-]{36}$", browser.Text("lblMessage"))
+        browser.Get("BoardMessageList.aspx")
+        browser.Post(Fields(P & "ddCallingType", "0", P & "txtCaller", "admin", P & "txtCallee", "", P & "txtBoardMessage", "lost", P & "Button7", "Send"))
+        Assert.Equal("错误： 被叫用户名不能为空", browser.Text("ctl00_mainContent_lblMessage"))
+        browser.Post(Fields(P & "ddCallingType", "1", P & "txtCaller", "admin", P & "txtBoardMessage", "maintenance at ten", P & "Button7", "Send"))
+        Assert.StartsWith("发送成功 : MsgId=", browser.Text("ctl00_mainContent_lblMessage"))
+        Assert.Contains("<td>maintenance at ten</td>", browser.Get("BoardMessageList.aspx"))
+        Assert.Contains("<td>hi alice</td>", browser.Html)
+    End Sub
+
+    <Fact>
+    Public Sub EachExternalAddressModeIsSavedAndShownAgain()
+        Dim browser As SiteClient = SiteClient.SignedIn()
+        browser.Get("ExternIPManager.aspx")
+        browser.Post(Fields(P & "DropDownList1", "2", "__EVENTTARGET", P & "DropDownList1"))
+        browser.Post(Fields(P & "txtStaticExternIPAddress", "203.0.113.9", P & "Button5", "Save"))
+        Assert.Equal("保存成功", browser.Text("ctl00_mainContent_lblMessage"))
+        browser.Get("ExternIPManager.aspx")
+        Assert.Equal("203.0.113.9", browser.Value("ctl00_mainContent_txtStaticExternIPAddress"))
+
+        browser.Post(Fields(P & "DropDownList1", "3", "__EVENTTARGET", P & "DropDownList1"))
+        browser.Post(Fields(P & "txtUPnPRouteIPAddress", "192.0.2.1", P & "chkMediaPort", "on", P & "Button7", "Save"))
+        browser.Get("ExternIPManager.aspx")
+        Assert.Equal("192.0.2.1", browser.Value("ctl00_mainContent_txtUPnPRouteIPAddress"))
+        Assert.Contains("checked", System.Text.RegularExpressions.Regex.Match(browser.Html, "<input[^>]*chkMediaPort[^>]*>").Value)
+
+        browser.Post(Fields(P & "DropDownList1", "1", "__EVENTTARGET", P & "DropDownList1"))
+        browser.Post(Fields(P & "txtCheckTime", "120", P & "Button11", "Save"))
+        browser.Get("ExternIPManager.aspx")
+        Assert.Equal("120", browser.Value("ctl00_mainContent_txtCheckTime"))
+
+        browser.Post(Fields(P & "DropDownList1", "4", "__EVENTTARGET", P & "DropDownList1"))
+        browser.Post(Fields(P & "Button9", "Save"))
+        Dim factory As New Dordaza.Sip.Common.ExternIPFactoryServiceSystemFactory()
+        Assert.False(factory.GetInstance().Enable)
+    End Sub
+
+    <Fact>
+    Public Sub AdminPasswordIsChangedAndAWrongOldOneRefused()
+        Dim webConfig As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "004_DordazaWebUI", "src", "web.config"))
+        Dim original As Byte() = IO.File.ReadAllBytes(webConfig)
+        Try
+            Dim browser As SiteClient = SiteClient.SignedIn()
+            browser.Get("AdminTools.aspx")
+            browser.Post(Fields(P & "txtOldPassword", "wrong", P & "txtNewPassword", "admin2", P & "txtConfirmPassword", "admin2", P & "SaveButton", "Save"))
+            Assert.Equal("The old password is wrong.", browser.Text("ctl00_mainContent_lblMessage"))
+            browser.Post(Fields(P & "txtOldPassword", "admin", P & "txtNewPassword", "admin2", P & "txtConfirmPassword", "admin2", P & "SaveButton", "Save"))
+            Assert.Equal("Saved successfully.", browser.Text("ctl00_mainContent_lblMessage"))
+            Assert.Contains("315F166C5ACA63A157F7D41007675CB44A948B33", IO.File.ReadAllText(webConfig).ToUpper())
+        Finally
+            IO.File.WriteAllBytes(webConfig, original)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SampleTableRowIsInsertedAndDeleted()
+        Dim browser As SiteClient = SiteClient.SignedIn()
+        browser.Get("ch12_TIO_1201_EnableInsertionInDataSourceControl.aspx")
+        browser.ClickLink("New")
+        Dim inputs As String() = browser.TextInputs()
+        browser.ClickLink("Insert", Fields(inputs(0), "Conference bridge", inputs(1), "12.5"))
+        Assert.Contains("<td>Conference bridge</td>", browser.Get("TestDB.aspx"))
+        browser.Get("ch11_TIO_1106_DeleteRecord_1.aspx")
+        Dim row As Integer = Rows(browser.Html) - 1
+        GridCommand(browser, "GridView1", "Delete$" & row)
+        Assert.DoesNotContain("Conference bridge", browser.Get("TestDB.aspx"))
+    End Sub
 End Class

@@ -1,6 +1,7 @@
 Imports Dordaza.Sip.SystemFrameworks
 Public Class LifetimeControl
     Inherits MarshalByRefObject
+    Implements IDisposable
 
     Public Sub New()
     End Sub
@@ -13,4 +14,11 @@ Public Class LifetimeControl
         Log.Information("Never Lifetime" & Me.GetType().ToString())
         Return Nothing
     End Function
+
+    ''' <summary>
+    ''' Nothing to release: the object lives until it is disconnected. A caller that disposes what
+    ''' it creates, as a data source control does, reaches it here through its proxy.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+    End Sub
 End Class

@@ -22,7 +22,7 @@ Module Program
             {"DialogSystem", New DialogSystem(New DialogControl(store))},
             {"UserCdrSystem", New UserCdrSystem(cdr)},
             {"CdrSystem", New CdrSystem(cdr)},
-            {"MessageSystem", New MessageControl(store)},
+            {"MessageSystem", New MessageSystem(New MessageControl(store))},
             {"WorkerProcessControl", New WorkerProcessControl(New WorkerControl(store))},
             {"ProvisoInfoSystem", New ProvisoInfoSystem(New ProvisoControl())}}
         Dim factory As New ExternIPFactoryServiceSystemFactory()

@@ -4,7 +4,6 @@
 Imports Dordaza.Sip.Common
 
 Public Class MessageControl
-    Inherits LifetimeControl
     Implements IMessageSystemControl
     Private _store As Store
 
