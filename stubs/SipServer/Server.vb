@@ -97,6 +97,7 @@ End Class
 ''' </summary>
 Public MustInherit Class ExternIPSettingsControl
     Inherits LifetimeControl
+    Implements IExternalIPServiceControl
     Protected _store As Store
 
     Public Sub New(ByVal store As Store)
@@ -116,7 +117,7 @@ Public MustInherit Class ExternIPSettingsControl
         End SyncLock
     End Sub
 
-    Public Property Enable() As Boolean
+    Public Property Enable() As Boolean Implements IExternalIPServiceControl.Enable
         Get
             Return Settings.Enable
         End Get
@@ -170,15 +171,6 @@ Public Class DynamicExternIPControl
         MyBase.New(store)
     End Sub
 
-    Public Property ServiceEnable() As Boolean Implements IExternalIPServiceControl.Enable
-        Get
-            Return Enable
-        End Get
-        Set(ByVal value As Boolean)
-            Enable = value
-        End Set
-    End Property
-
     Public Property DynamicExternIPCheckInterval() As Integer Implements IDynamicExternIPControl.DynamicExternIPCheckInterval
         Get
             Return Settings.DynamicCheckInterval
@@ -203,15 +195,6 @@ Public Class StaticExternIPControl
         MyBase.New(store)
     End Sub
 
-    Public Property ServiceEnable() As Boolean Implements IExternalIPServiceControl.Enable
-        Get
-            Return Enable
-        End Get
-        Set(ByVal value As Boolean)
-            Enable = value
-        End Set
-    End Property
-
     Public Property ExternalIPAddressString() As String Implements IStaticExternalIPControl.ExternalIPAddressString
         Get
             Return Settings.StaticAddress
@@ -229,15 +212,6 @@ Public Class UPnPExternIPControl
     Public Sub New(ByVal store As Store)
         MyBase.New(store)
     End Sub
-
-    Public Property ServiceEnable() As Boolean Implements IExternalIPServiceControl.Enable
-        Get
-            Return Enable
-        End Get
-        Set(ByVal value As Boolean)
-            Enable = value
-        End Set
-    End Property
 
     Public Property RouteIPAddressString() As String Implements IUPnPExternalIPControl.RouteIPAddressString
         Get
