@@ -133,4 +133,26 @@ Public Class RtpProxyTests
             Assert.Equal(reader.BaseStream.Length, reader.BaseStream.Position)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ReInviteKeepsTheSessionAndStopThenStartServesAgain()
+        Dim ua As UdpClient = NewUA()
+        Dim before As MirrorMediaData = _proxy.UpdateRtpSession("reinvite", ClientOf("a", ua))(0)
+        _proxy.ReInviteRtpSession("reinvite")
+        _proxy.ReInviteRtpSession("unknown")
+        Assert.Equal(before.Port, _proxy.UpdateRtpSession("reinvite", ClientOf("a", ua))(0).Port)
+
+        _proxy.Stop()
+        Dim fresh As MirrorMediaData = _proxy.UpdateRtpSession("reinvite", ClientOf("a", ua))(0)
+        Assert.NotEqual(before.Port, fresh.Port)
+        _proxy.Start()
+        Dim caller As UdpClient = NewUA(), called As UdpClient = NewUA()
+        Dim toCaller As MirrorMediaData = _proxy.UpdateRtpSession("after-start", ClientOf("caller", caller))(0)
+        Dim toCalled As MirrorMediaData = _proxy.UpdateRtpSession("after-start", ClientOf("called", called))(0)
+        Latch(caller, EndPointOf(toCalled))
+        Assert.Equal("again", Relay(called, EndPointOf(toCaller), caller, "again"))
+        For Each id As String In {"reinvite", "after-start"}
+            _proxy.ReleaseRtpSession(id)
+        Next
+    End Sub
 End Class

@@ -95,6 +95,7 @@ Public Class SessionManager
                 Exit Sub
             End If
             Me._sessionDictionary.Values.CopyTo(array, 0)
+            Me._sessionDictionary.Clear()
         End SyncLock
         For Each item As RtpSession In array
             Try
