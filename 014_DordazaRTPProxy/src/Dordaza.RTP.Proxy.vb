@@ -100,6 +100,8 @@ Public Class ClientAgent
             _package.Init()
             m_RtpListener = _package.RtpChannel
             m_RtcpListener = _package.Rtcpchannel
+            Me.RemoteClientAgent = m_remoteClientAgent
+            If Not m_Media Is Nothing Then Me.Media = m_Media
             m_RtpListener.Start()
             m_RtcpListener.Start()
             m_ep = _package.LocalEndPoint

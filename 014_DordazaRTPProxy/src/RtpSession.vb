@@ -119,8 +119,9 @@ Public Class RtpSession
     Private _lock As New Object
 
     ''' <summary>
-    ''' Resets all agents but leaves the state and update flags alone. Later Update calls
-    ''' therefore do not re-read client media.
+    ''' Resets all agents, each keeping its peer and the media it was given, but leaves the state
+    ''' and update flags alone. Later Update calls therefore do not re-read client media; each
+    ''' side latches again on its first packet.
     ''' </summary>
     Public Sub ReInit()
         SyncLock Me._lock
