@@ -94,6 +94,8 @@ Public Class SiteTests
         Assert.Equal("更新成功！", browser.Text("ctl00_mainContent_lblMessage"))
         Assert.Equal(42, New Generic().GetData().maxForward)
         Assert.Equal("127.0.0.1", New Generic().GetData().domain)
+        browser.Post(Fields(P & "FormView1$txtport", "abc", P & "FormView1$UpdateButton", "Save"))
+        Assert.Equal("错误:Input string was not in a correct format.", browser.Text("ctl00_mainContent_lblMessage"))
     End Sub
 
     <Fact>
@@ -154,6 +156,8 @@ Public Class SiteTests
     Public Sub RatesAreAddedListedEditedAndDeleted()
         Dim browser As SiteClient = SiteClient.SignedIn()
         browser.Get("AddPstnRate.aspx")
+        browser.Post(Fields(P & "FormView1$txtPrefix", "0044", P & "FormView1$txtLocation", "UK", P & "FormView1$txtUnitPrice", "cheap", P & "FormView1$txtUnit", "60", P & "FormView1$InsertButton", "Add"))
+        Assert.StartsWith("An error occurred.", browser.Text("ctl00_mainContent_lblMessage"))
         browser.Post(Fields(P & "FormView1$txtPrefix", "0044", P & "FormView1$txtLocation", "UK", P & "FormView1$txtUnitPrice", "0.3", P & "FormView1$txtUnit", "60", P & "FormView1$InsertButton", "Add"))
         Assert.Equal("Saved successfully.", browser.Text("ctl00_mainContent_lblMessage"))
         Assert.Contains("<td>0044</td>", browser.Get("PstnRateList.aspx"))

@@ -8,7 +8,7 @@ Partial Class AddPstnRate
             lblMessage.Text = Resources.Resource1.Succeed
         Else
             e.ExceptionHandled = True
-            lblMessage.Text = Resources.Resource1.ErrorMessage & e.Exception.InnerException.Message
+            lblMessage.Text = Resources.Resource1.ErrorMessage & e.Exception.GetBaseException().Message
         End If
     End Sub
 End Class

@@ -27,7 +27,7 @@ Partial Public Class General
             ' 设置ExceptionHandled属性指示是否已处理异常
             e.ExceptionHandled = True
 
-            lblMessage.Text = "错误:" & e.Exception.InnerException.Message
+            lblMessage.Text = "错误:" & e.Exception.GetBaseException().Message
         End If
     
     End Sub

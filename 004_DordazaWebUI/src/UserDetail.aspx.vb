@@ -33,7 +33,7 @@ Partial Class UserDetail
             ' Marking the exception handled stops it propagating; the error text shows in
             ' lblResult.
             e.ExceptionHandled = True
-            lblResult.Text = GetLocalResourceObject("Error") & e.Exception.InnerException.Message
+            lblResult.Text = GetLocalResourceObject("Error") & e.Exception.GetBaseException().Message
         End If
     End Sub
 
@@ -44,7 +44,7 @@ Partial Class UserDetail
                 lblResult.Text = GetLocalResourceObject("UpdateSucceed")
             Else
                 e.ExceptionHandled = True
-                lblResult.Text = GetLocalResourceObject("Error") & e.Exception.InnerException.Message
+                lblResult.Text = GetLocalResourceObject("Error") & e.Exception.GetBaseException().Message
             End If
         Catch ex As Exception
         End Try

@@ -16,7 +16,7 @@ Partial Class UserList
         If Not e.Exception Is Nothing Then
             ' Handled so the page shows the error instead of failing.
             e.ExceptionHandled = True
-            lblMessage.Text = GetLocalResourceObject("Error") & e.Exception.InnerException.Message
+            lblMessage.Text = GetLocalResourceObject("Error") & e.Exception.GetBaseException().Message
         End If
     End Sub
 End Class
