@@ -294,6 +294,13 @@ Public Class SiteTests
         browser.Post(Fields(P & "Button9", "Save"))
         Dim factory As New Dordaza.Sip.Common.ExternIPFactoryServiceSystemFactory()
         Assert.False(factory.GetInstance().Enable)
+        browser.Get("ExternIPManager.aspx")
+        Assert.Contains("<option selected=""selected"" value=""4"">", browser.Html)
+        browser.Post(Fields(P & "DropDownList1", "2", "__EVENTTARGET", P & "DropDownList1"))
+        browser.Post(Fields(P & "Button5", "Save"))
+        browser.Get("ExternIPManager.aspx")
+        Assert.Contains("<option selected=""selected"" value=""2"">", browser.Html)
+        Assert.Equal("203.0.113.9", browser.Value("ctl00_mainContent_txtStaticExternIPAddress"))
     End Sub
 
     <Fact>

@@ -153,9 +153,12 @@ Public Class ExternIPFactoryControl
         End Set
     End Property
 
+    ''' <summary>
+    ''' NullExternalIP while the service is disabled; the stored mode stays for the next enable.
+    ''' </summary>
     Public Property SelectExternIPServiceMode() As ExternIPModeType Implements IExternIPFactoryServiceControl.SelectExternIPServiceMode
         Get
-            Return Settings.Mode
+            Return If(Settings.Enable, Settings.Mode, ExternIPModeType.NullExternalIP)
         End Get
         Set(ByVal value As ExternIPModeType)
             Change(Sub() Settings.Mode = value)
