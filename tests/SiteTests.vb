@@ -101,6 +101,9 @@ Public Class SiteTests
     <Fact>
     Public Sub UsersAreEditedAndDeletedWhileTheLicenceRefusesAdding()
         Dim browser As SiteClient = SiteClient.SignedIn()
+        browser.Get("UserDetail.aspx?UserId=1001")
+        Assert.Equal("alice", browser.Value("ctl00_mainContent_FormView1_txtUserName"))
+        Assert.Equal("10", browser.Text("ctl00_mainContent_FormView1_lblBalance"))
         browser.Get("UserDetail.aspx?Mode=Insert")
         browser.Post(Fields(P & "FormView1$txtUserName", "ivan", P & "FormView1$txtPassword", "ivan-pw", P & "FormView1$InsertButton", "Add"))
         Assert.Equal("Error: 已超过最大用户数.", browser.Text("ctl00_mainContent_lblResult"))
