@@ -16,6 +16,7 @@ Public Class RouteTableTests
         Dim outside As IPAddress = LocalAddresses().First(Function(a) a.AddressFamily = Sockets.AddressFamily.InterNetwork AndAlso Not IPAddress.IsLoopback(a))
         Dim local As IPAddress = RouteTable.GetBestLocalIPAddressEx(outside)
         Assert.Contains(local, LocalAddresses())
+        Assert.Equal(IPAddress.Loopback, RouteTable.GetBestLocalIPAddressEx(IPAddress.Loopback))
     End Sub
 
     <Fact>
