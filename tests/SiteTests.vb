@@ -146,7 +146,6 @@ Public Class SiteTests
         browser.Post(Fields(P & "txtUserName", "lena", P & "ddYear", CStr(day.Year), P & "ddMonth", CStr(day.Month), P & "ddDay", CStr(day.Day), P & "Button7", "Show"))
         Assert.Contains("<td>25.5</td>", browser.Html)
         Assert.Contains("<td>lena</td>", browser.Html)
-        browser.Get("ChangeLogList.aspx")
         browser.Post(Fields(P & "txtUserName", "lena", P & "ddYear", "2027", P & "ddMonth", "1", P & "ddDay", "1", P & "Button7", "Show"))
         Assert.Equal(HttpStatusCode.OK, browser.Status)
         Assert.DoesNotContain("<td>lena</td>", browser.Html)

@@ -18,4 +18,11 @@ Partial Public Class ChangeLogList
         e.Cancel = Dordaza.WebSite.Client.SipUser.GetUser(txtUserName.Text.Trim()) Is Nothing
     End Sub
 
+    ''' <summary>
+    ''' Lists the log again, so that a changed start date alone is queried too.
+    ''' </summary>
+    Protected Sub Button7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button7.Click
+        GridView1.DataBind()
+    End Sub
+
 End Class
