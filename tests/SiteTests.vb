@@ -140,6 +140,8 @@ Public Class SiteTests
         Assert.Equal("Credited.", browser.Text("ctl00_mainContent_lblMessage"))
         Assert.Equal("0", browser.Text("ctl00_mainContent_lblOldBalance"))
         Assert.Equal("25.5", browser.Text("ctl00_mainContent_lblNewBalance"))
+        browser.Post(Fields(P & "txtUserName", "lena", P & "txtAmount", "200000", P & "CreditButton", "Credit"))
+        Assert.Equal(25.5D, SipUserManager.GetUser("lena").Balance)
 
         browser.Get("ChangeLogList.aspx")
         Dim day As Date = Date.Today
@@ -239,6 +241,7 @@ Public Class SiteTests
         Assert.Equal("错误:该用户名不存在", browser.Text("ctl00_mainContent_lblMessage"))
         browser.Post(Fields(P & "txtUserName", "alice", P & "btnSearchDetail", "Search"))
         Assert.StartsWith("UserCallDetailDisplay.aspx?UserId=1001&", browser.Location)
+        Assert.EndsWith("&stopTime=" & New Date(Now.Year, Now.Month, 1).AddMonths(1).ToString(), Uri.UnescapeDataString(browser.Location))
         browser.Get("UserCallDetailDisplay.aspx?UserId=1001&startTime=" & Uri.EscapeDataString(New Date(2026, 11, 1).ToString()) & "&stopTime=" & Uri.EscapeDataString(New Date(2026, 12, 1).ToString()))
         Assert.Equal(3, Rows(browser.Html))
     End Sub
@@ -303,6 +306,11 @@ Public Class SiteTests
         browser.Get("ExternIPManager.aspx")
         Assert.Contains("<option selected=""selected"" value=""2"">", browser.Html)
         Assert.Equal("203.0.113.9", browser.Value("ctl00_mainContent_txtStaticExternIPAddress"))
+        browser.Post(Fields(P & "txtStaticExternIPAddress", "198.51.100.7", P & "Button6", "Reload"))
+        Assert.Equal("203.0.113.9", browser.Value("ctl00_mainContent_txtStaticExternIPAddress"))
+        browser.Post(Fields(P & "txtStaticExternIPAddress", "not an address", P & "Button5", "Save"))
+        Dim staticFactory As New Dordaza.Sip.Common.StaticExternalIPSystemFactory()
+        Assert.Equal("203.0.113.9", staticFactory.GetInstance().ExternalIPAddressString)
     End Sub
 
     <Fact>

@@ -7,6 +7,8 @@ Public Class BankCredit
     Inherits System.Web.UI.Page
 
     Protected Sub CreditButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CreditButton.Click
+        ' The validators check the amount here as well, for a post sent without client script.
+        If Not Page.IsValid Then Exit Sub
         Try
             Dim userName As String = txtUserName.Text.Trim
             Dim balance As Decimal

@@ -76,15 +76,19 @@ Public Class ExternIPManager
             ' dropdown item values 1 to 4.
             Me.DropDownList1.SelectedValue = mode
 
+            ' Leaving the active view first makes SelectView raise Activate even when the stored
+            ' mode's view is already active, so its fields are reloaded.
+            MultiView1.ActiveViewIndex = -1
             SelectView(mode)
 
         Catch ex As Exception
-
+            Me.lblMessage.Text = "失败:" & ex.Message
         End Try
     End Sub
 
 
     Private Sub Save()
+        If Not IsValid Then Return
 
         Try
             Dim activeIndex As Integer = MultiView1.ActiveViewIndex

@@ -15,7 +15,7 @@ Public Class UserModules_GenericUserControl
         user.UserName = txtUserName.Text.Trim
         user.Password = txtPwd.Text.Trim
         user.AddressOfRecord = txtUserName.Text.Trim + "@" + domainData.domain
-
+        Validate = True
     End Function
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load

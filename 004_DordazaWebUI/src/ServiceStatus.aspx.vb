@@ -59,6 +59,9 @@ Partial Public Class ServiceStatus
 
     Private Sub Flush()
         Dim processControl As IWorkerProcessControl = WorkerProcessFactory.GetInstance()
+        If processControl Is Nothing Then
+            Return
+        End If
         Dim status As Sip.Common.ServiceStatus = processControl.GetServiceStatus()
         Select Case status
             Case Sip.Common.ServiceStatus.StartUp

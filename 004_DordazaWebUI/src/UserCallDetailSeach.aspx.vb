@@ -23,8 +23,8 @@ Partial Public Class UserCallDetailSeach
         End If
         If RadioButtonCurrentMonth.Checked Then
             fromTime = New DateTime(Now.Year, Now.Month, 1, 0, 0, 0)
-            ' toTime is midnight at the start of the last day; in March this gives March 31 00:00.
-            toTime = New DateTime(Now.Year, Now.Month, Date.DaysInMonth(Now.Year, Now.Month), 0, 0, 0)
+            ' toTime is midnight at the start of the next month; in March this gives April 1 00:00.
+            toTime = New DateTime(Now.Year, Now.Month, 1, 0, 0, 0).AddMonths(1)
         End If
         Dim url As String = String.Format("UserCallDetailDisplay.aspx?UserId={0}&startTime={1}&stopTime={2}", removeUserId, fromTime, toTime)
         Response.Redirect(url)
