@@ -10,6 +10,7 @@ Public Class BlockingQueue(Of T)
  Private _queueLimit As Integer
  Private _isClose As Boolean = False
  Public Sub New(ByVal counterName As String, ByVal queueLimit As Integer)
+  _queueLimit = queueLimit
   Try
    If PerformanceCounterCategory.Exists("Dordaza") Then
     _receiveCounters = New PerformanceCounter("Dordaza", counterName, False)
@@ -17,7 +18,6 @@ Public Class BlockingQueue(Of T)
     _receiveCounters.NextSample()
     _hasCounter = True
    End If
-   _queueLimit = queueLimit
   Catch ex As Exception
    SystemFrameworks.Log.LogError(ex)
   End Try

@@ -40,7 +40,7 @@ Public Class ProxyEncrypt
   Try
    _IpWhiteList.Add(ip)
   Catch ex As Exception
-
+   Log.LogError(ex)
   End Try
  End Sub
 
@@ -48,7 +48,7 @@ Public Class ProxyEncrypt
   Try
    _IpWhiteList.Remove(ip)
   Catch ex As Exception
-
+   Log.LogError(ex)
   End Try
  End Sub
 End Class

@@ -16,7 +16,7 @@ Public Class ProxyEncyptFactory
    RtpMediaWhiteIpList = New WhiteIpListXml(RtpMediaWhiteIplistFileName)
    SipMessageWhiteIpList = New WhiteIpListXml(SipMessageWhiteIplistFileName)
   Catch ex As Exception
-
+   Log.LogError(ex)
   End Try
   _SipMessageEncrypt = New ProxyEncrypt(_SipMessageKey, SipMessageWhiteIpList)
   _SipMediaEncrypt = New ProxyEncrypt(_RtpMediaKey, RtpMediaWhiteIpList)

@@ -37,7 +37,9 @@ Public Class SafeDictionary(Of TKey, TValue)
  End Sub
 
  Private Function ICollection_Contains(ByVal item As System.Collections.Generic.KeyValuePair(Of TKey, TValue)) As Boolean Implements System.Collections.Generic.ICollection(Of System.Collections.Generic.KeyValuePair(Of TKey, TValue)).Contains
-  Return CType(_d, ICollection(Of KeyValuePair(Of TKey, TValue))).Contains(item)
+  SyncLock _syncRoot
+   Return CType(_d, ICollection(Of KeyValuePair(Of TKey, TValue))).Contains(item)
+  End SyncLock
  End Function
 
  Private Sub ICollection_CopyTo(ByVal array As System.Collections.Generic.KeyValuePair(Of TKey, TValue)(), ByVal arrayIndex As Integer) Implements System.Collections.Generic.ICollection(Of System.Collections.Generic.KeyValuePair(Of TKey, TValue)).CopyTo
@@ -84,12 +86,16 @@ Public Class SafeDictionary(Of TKey, TValue)
  End Sub
 
  Public Function ContainsKey(ByVal key As TKey) As Boolean Implements System.Collections.Generic.IDictionary(Of TKey, TValue).ContainsKey
-  Return _d.ContainsKey(key)
+  SyncLock _syncRoot
+   Return _d.ContainsKey(key)
+  End SyncLock
  End Function
 
  Public Property Item(ByVal key As TKey) As TValue Implements System.Collections.Generic.IDictionary(Of TKey, TValue).Item
   Get
-   Return _d.Item(key)
+   SyncLock _syncRoot
+    Return _d.Item(key)
+   End SyncLock
   End Get
   Set(ByVal value As TValue)
    SyncLock _syncRoot
@@ -101,7 +107,7 @@ Public Class SafeDictionary(Of TKey, TValue)
  Public ReadOnly Property Keys() As System.Collections.Generic.ICollection(Of TKey) Implements System.Collections.Generic.IDictionary(Of TKey, TValue).Keys
   Get
    SyncLock _syncRoot
-    Return _d.Keys
+    Return New List(Of TKey)(_d.Keys)
    End SyncLock
   End Get
  End Property
@@ -121,16 +127,20 @@ Public Class SafeDictionary(Of TKey, TValue)
  Private ReadOnly Property IDictionary_Values() As System.Collections.Generic.ICollection(Of TValue) Implements System.Collections.Generic.IDictionary(Of TKey, TValue).Values
   Get
    SyncLock _syncRoot
-    Return _d.Values
+    Return New List(Of TValue)(_d.Values)
    End SyncLock
   End Get
  End Property
 
  Public Function GetEnumerator() As System.Collections.Generic.IEnumerator(Of System.Collections.Generic.KeyValuePair(Of TKey, TValue)) Implements System.Collections.Generic.IEnumerable(Of System.Collections.Generic.KeyValuePair(Of TKey, TValue)).GetEnumerator
-  Return _d.GetEnumerator()
+  SyncLock _syncRoot
+   Return New List(Of KeyValuePair(Of TKey, TValue))(_d).GetEnumerator()
+  End SyncLock
  End Function
 
  Private Function IEnumerable_GetEnumerator() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
-  Return _d.GetEnumerator()
+  SyncLock _syncRoot
+   Return New List(Of KeyValuePair(Of TKey, TValue))(_d).GetEnumerator()
+  End SyncLock
  End Function
 End Class
