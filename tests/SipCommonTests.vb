@@ -39,6 +39,7 @@ Public Class SipCommonTests
         Assert.Equal(CallingServiceType.DomesticPSTN, service.GetServiceType(Session(CallingType.SipUser, "alice", CallingType.OutboundDomain, "0105551234")))
         Assert.Equal(CallingServiceType.InternationalPSTN, service.GetServiceType(Session(CallingType.InboundDomain, "0044207", CallingType.SipUser, "bob")))
         Assert.Equal(CallingServiceType.Unknown, service.GetServiceType(Session(CallingType.SipUser, "alice", CallingType.OutboundDomain, "5551234")))
+        Assert.Equal(CallingServiceType.Unknown, service.GetServiceType(Session(CallingType.AnonymousSipUser, Nothing, CallingType.SipUser, "bob")))
     End Sub
 
     <Fact>

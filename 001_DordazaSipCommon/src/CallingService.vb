@@ -79,18 +79,18 @@ Public Class CallingService
 
     ''' <summary>
     ''' Only two directions count: a SIP user dialling out, where the called number is checked, and
-    ''' an inbound call to a SIP user, where the caller number is checked. Caller, Called and the
-    ''' checked PublicId must be set.
+    ''' an inbound call to a SIP user, where the caller number is checked. Caller and Called must be
+    ''' set; a PublicId is read only for these two directions.
     ''' </summary>
     Private Function IsLocalPSTN(ByVal session As CallingSession) As Boolean
         'Caller sip call a number 
-        If session.Caller.CallingType = CallingType.SipUser And session.Called.CallingType = CallingType.OutboundDomain _
-            And IsStartWithZero(session.Called.PublicId) Then
+        If session.Caller.CallingType = CallingType.SipUser AndAlso session.Called.CallingType = CallingType.OutboundDomain _
+            AndAlso IsStartWithZero(session.Called.PublicId) Then
             Return True
         End If
         'Caller call sip
-        If session.Caller.CallingType = CallingType.InboundDomain And session.Called.CallingType = CallingType.SipUser _
-            And IsStartWithZero(session.Caller.PublicId) Then
+        If session.Caller.CallingType = CallingType.InboundDomain AndAlso session.Called.CallingType = CallingType.SipUser _
+            AndAlso IsStartWithZero(session.Caller.PublicId) Then
             Return True
         End If
         Return False
@@ -98,13 +98,13 @@ Public Class CallingService
 
     Private Function IsInternationalPSTN(ByVal session As CallingSession) As Boolean
         'Caller sip call a number 
-        If session.Caller.CallingType = CallingType.SipUser And session.Called.CallingType = CallingType.OutboundDomain _
-            And IsStartWithZeroZero(session.Called.PublicId) Then
+        If session.Caller.CallingType = CallingType.SipUser AndAlso session.Called.CallingType = CallingType.OutboundDomain _
+            AndAlso IsStartWithZeroZero(session.Called.PublicId) Then
             Return True
         End If
         'Caller call sip
-        If session.Caller.CallingType = CallingType.InboundDomain And session.Called.CallingType = CallingType.SipUser _
-            And IsStartWithZeroZero(session.Caller.PublicId) Then
+        If session.Caller.CallingType = CallingType.InboundDomain AndAlso session.Called.CallingType = CallingType.SipUser _
+            AndAlso IsStartWithZeroZero(session.Caller.PublicId) Then
             Return True
         End If
         Return False

@@ -111,7 +111,7 @@ Public Class NatRoutingElementCollection
     End Function
 
     Protected Overrides Function [GetElementKey](element As ConfigurationElement) As Object
-        Return CType(element, NatRoutingElement)
+        Return CType(element, NatRoutingElement).Id
     End Function
 End Class
 
