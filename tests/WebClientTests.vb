@@ -139,6 +139,23 @@ Public Class WebClientTests
     End Sub
 
     <Fact>
+    Public Sub CallRecordsAreEmptyWithoutThePublicGroup()
+        Dim groups As New UserGroupSystem()
+        Dim data As SipUserGroupData = groups.GetUserGroup("Users")
+        data.Name = "Users-renamed"
+        groups.Update(data)
+        Try
+            Dim cdr As New Dordaza.Web.Client.ObjectSource.Cdr()
+            Assert.Empty(cdr.GetCdr(2026, 11))
+            Assert.Empty(cdr.GetCdr(2026, 11, "alice", 0))
+            Assert.Empty(cdr.GetCdr(2026, 11, 3, "alice", 0))
+        Finally
+            data.Name = "Users"
+            groups.Update(data)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DeleteCdrRemovesTheRecordsBeforeTheDate()
         Dim group As SipUserGroup = SipUserGroup.GetUserGroupByPublic()
         Dim details As New UserCallDetails()

@@ -30,9 +30,11 @@ Public Class Cdr
         Select Case callingType
             Case 0
                 userCallType = Dordaza.Sip.Common.CallingType.User
-                Dim user As Dordaza.WebSite.Client.SipUser = groupser.GetUser(userName)
-                If user IsNot Nothing Then
-                    result = user.GetCdr(year, month)
+                If groupser IsNot Nothing Then
+                    Dim user As Dordaza.WebSite.Client.SipUser = groupser.GetUser(userName)
+                    If user IsNot Nothing Then
+                        result = user.GetCdr(year, month)
+                    End If
                 End If
             Case 1
                 userCallType = Dordaza.Sip.Common.CallingType.Enterprise
@@ -69,9 +71,11 @@ Public Class Cdr
         Select Case callingType
             Case 0
                 userCallType = Dordaza.Sip.Common.CallingType.User
-                Dim user As Dordaza.WebSite.Client.SipUser = groupser.GetUser(userName)
-                If user IsNot Nothing Then
-                    result = user.GetCdr(year, month, day)
+                If groupser IsNot Nothing Then
+                    Dim user As Dordaza.WebSite.Client.SipUser = groupser.GetUser(userName)
+                    If user IsNot Nothing Then
+                        result = user.GetCdr(year, month, day)
+                    End If
                 End If
             Case 1
                 userCallType = Dordaza.Sip.Common.CallingType.Enterprise

@@ -58,10 +58,11 @@ Public Class SipUserGroup
     End Function
 
     ''' <summary>
-    ''' The result is wrapped even when the store returns Nothing.
+    ''' An unknown name gives Nothing.
     ''' </summary>
     Public Shared Function GetUserGroup(ByVal groupName As String) As SipUserGroup
         Dim userguroupdata As SipUserGroupData = _userGroupSystem.GetUserGroup(groupName)
+        If userguroupdata Is Nothing Then Return Nothing
         Return New SipUserGroup(userguroupdata)
     End Function
 
