@@ -45,10 +45,29 @@ Public Class WebClientTests
     End Sub
 
     <Fact>
+    Public Sub CreatedUsersKeepTheirRateGroupAndNamesWithOneHashGetTwoIds()
+        Dim nightRates As New PstnRateGroup(New PstnRateGroupData(2, "Night"))
+        SipUser.Create("mia", "mia-pw", SipUserGroup.GetUserGroupByPublic(), AccountPolicy.GetAccountPolicy(1), nightRates)
+        Assert.Equal("2", SipUser.GetUser("mia").UserInfo.Modules("PstnRateGroup"))
+
+        Dim seen As New Dictionary(Of Integer, String)
+        Dim i As Integer = 0
+        Do Until seen.ContainsKey(("user" & i).GetHashCode())
+            seen(("user" & i).GetHashCode()) = "user" & i
+            i += 1
+        Loop
+        Dim first As SipUser = SipUser.Create(seen(("user" & i).GetHashCode()), "pw")
+        Dim second As SipUser = SipUser.Create("user" & i, "pw")
+        Assert.NotEqual(first.Id, second.Id)
+        Assert.Equal("user" & i, SipUser.GetUser(second.Id).UserName)
+    End Sub
+
+    <Fact>
     Public Sub GroupsHoldTheirUsers()
         Dim group As SipUserGroup = SipUserGroup.Create("Sales", "sales desk")
-        group.Add("gina", "gina-pw")
+        Dim gina As SipUser = group.Add("gina", "gina-pw")
         Assert.Equal({"gina"}, SipUserGroup.GetUserGroup("Sales").GetUsers().Select(Function(u) u.UserName))
+        Assert.Equal("gina", SipUserGroup.GetUserGroup("Sales").GetUser(gina.Id).UserName)
         Assert.Null(SipUserGroup.GetUserGroupByPublic().GetUser("gina"))
         SipUserGroup.Remove(group)
     End Sub
@@ -131,6 +150,7 @@ Public Class WebClientTests
         Assert.Equal(2, report.CallerCount)
         Assert.Equal(1, report.CalledCount)
         Assert.Equal(2D, report.CallerSumAmount)
+        Assert.Equal(2, SipUserGroup.GetUserGroupByPublic().GetCdr(2026, 11, CallingWay.Called).Count)
         Dim groupReport As CdrGroupReportData = SipUserGroup.GetUserGroupByPublic().GetCdrReport(2026, 11)
         Assert.Equal(3, groupReport.Count)
         Assert.Equal(2.2D, groupReport.Sum)

@@ -23,7 +23,7 @@ Public Class SipUser
     Dim _pstnRateGroup As PstnRateGroup
     ''' <summary>
     ''' Loaded lazily. A missing "PstnRateGroup" entry is first set to "1", so group 1 is the
-    ''' fallback. The setter ignores Nothing and does not touch Modules; Update writes the id.
+    ''' fallback. The setter ignores Nothing; otherwise the group id goes into Modules at once.
     ''' </summary>
     Property PstnRateGroup() As PstnRateGroup
         Get
@@ -38,6 +38,7 @@ Public Class SipUser
         Set(ByVal value As PstnRateGroup)
             If Not value Is Nothing Then
                 _pstnRateGroup = value
+                _userInfo.Modules("PstnRateGroup") = CStr(value.Id)
             End If
         End Set
     End Property
@@ -398,13 +399,17 @@ Public Class SipUser
         Dim processCtrol As IWorkerProcessControl = WorkerProcessFactory.GetInstance()
         Dim generalData As GenericData = processCtrol.GetGenericData()
         Dim domain As String = username + "@" + generalData.domain
-        ' The id is derived only from the username's String.GetHashCode value.
+        ' The id is derived from the username's String.GetHashCode value, moved on past ids that
+        ' another user already has.
         Dim userId As Identify = Dordaza.Sip.Common.Identify.NewIdentify(username.GetHashCode())
+        While _worker.GetUser(userId) IsNot Nothing
+            userId = Dordaza.Sip.Common.Identify.NewIdentify(userId.Id + 1)
+        End While
         ' New users always start as Active.
         Dim userData As User = New User(username, password, domain, "", userId, sipUserGroup.Id, SipUserStatus.Active)
         Dim newUser As SipUser = New SipUser(New UserInfo(userData))
-        ' The bank id and policy id are written into Modules here, before AddUser stores the
-        ' record.
+        ' The bank, policy and rate group ids are written into Modules here, before AddUser
+        ' stores the record.
         newUser.BankAccountId = bankAccountId
         newUser.AccountPolicy = accountPolicy
         newUser.PstnRateGroup = pstnRateGroup
@@ -586,7 +591,7 @@ Public Class SipUser
     End Function
 
     Public Shared Function GetUser(ByVal userId As Identify, ByVal userGroup As SipUserGroup) As SipUser
-        Return GetUser(CStr(userId.Id), userGroup.Id)
+        Return GetUser(userId, userGroup.Id)
     End Function
 
     ''' <summary>

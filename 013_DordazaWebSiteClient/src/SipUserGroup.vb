@@ -117,7 +117,9 @@ Public Class SipUserGroup
 
     Private Function GetCdrCore(ByVal startDateTime As DateTime, ByVal endDateTime As DateTime, ByVal callingway As CallingWay) As IList(Of UserCallDetailData)
         Dim userCdrs As UserCallDetails = New UserCallDetails
-        Return userCdrs.GetUserGroupCdr(Id, startDateTime, endDateTime)
+        ' The store takes no direction, so Caller or Called keeps the records whose caller or
+        ' called side is in this group.
+        Return userCdrs.GetUserGroupCdr(Id, startDateTime, endDateTime).Where(Function(r) callingway = CallingWay.NoAppoint OrElse If(callingway = CallingWay.Caller, r.CallerUserGroupId, r.CalledUserGroupId) = Id.Id).ToList()
     End Function
 
     ''' <summary>
@@ -166,7 +168,7 @@ Public Class SipUserGroup
         Dim startTime As DateTime = New DateTime(year, month, day, 0, 0, 0)
         Dim stopTime As DateTime = startTime.AddDays(1)
 
-        Return GetCdrCore(startTime, stopTime, 0)
+        Return GetCdrCore(startTime, stopTime, CallingWay.NoAppoint)
     End Function
 
     Public Function GetCdr(ByVal year As Integer, ByVal month As Integer, ByVal day As Integer, ByVal callingway As CallingWay) As IList(Of UserCallDetailData)
@@ -181,7 +183,7 @@ Public Class SipUserGroup
         Dim StartDateTime As DateTime = New DateTime(year, month, 1, 0, 0, 0)
         Dim EndDateTime As DateTime = StartDateTime.AddMonths(1)
 
-        Return GetCdrCore(StartDateTime, EndDateTime, 0)
+        Return GetCdrCore(StartDateTime, EndDateTime, CallingWay.NoAppoint)
     End Function
 
     Public Function GetCdr(ByVal year As Integer, ByVal month As Integer, ByVal callingway As CallingWay) As IList(Of UserCallDetailData)

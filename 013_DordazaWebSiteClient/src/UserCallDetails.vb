@@ -19,9 +19,9 @@ Public Class UserCallDetails
                                ByVal startTime As Date, ByVal stopTime As Date, _
                                ByVal startRowIndex As Integer, ByVal maximumRows As Integer) As Integer
         Dim context As HttpContext = HttpContext.Current
-        ' The key holds the user, start time and stop time, and the dates are turned into text
-        ' in the current culture.
-        Dim cacheKey As String = "SipUserCdrCount:" & userId.ToString() & ";" & startTime & ";" & stopTime
+        ' The key holds the user, calling type, start time and stop time, and the dates are
+        ' turned into text in the current culture.
+        Dim cacheKey As String = "SipUserCdrCount:" & userId.ToString() & ";" & callingType & ";" & startTime & ";" & stopTime
         If context.Cache(cacheKey) Is Nothing Then
             Dim rowCount As Integer = _worker.GetUserCdrCount(userId, callingType, startTime, stopTime, CallingWay.NoAppoint)
             ' Sliding expiration: the count is dropped 10 seconds after its last read. Low
