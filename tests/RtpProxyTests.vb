@@ -150,6 +150,7 @@ Public Class RtpProxyTests
         Assert.Equal("to called", Relay(caller, EndPointOf(beforeCalled), called, "to called"))
 
         _proxy.Stop()
+        Assert.DoesNotContain(String.Format("0100007F:{0:X4}", before.Port), File.ReadAllText("/proc/net/udp"))
         Dim fresh As MirrorMediaData = _proxy.UpdateRtpSession("reinvite", ClientOf("caller", caller))(0)
         Assert.NotEqual(before.Port, fresh.Port)
         _proxy.Start()

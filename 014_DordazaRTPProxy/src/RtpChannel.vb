@@ -164,17 +164,20 @@ Public Class RtpChannel
             End If
         End If
 Re:
-        If _exitCount < 10 Then
+        ' A disposed channel has closed its socket, so its receive is not started again.
+        If _exitCount < 10 AndAlso Not channel.disposedValue Then
             Try
                 channel.m_udpRtpListener.BeginReceive(m_receiveCallBack, channel)
             Catch exerr As SocketException
                 If exerr.ErrorCode = 10054 Then '' 连接已断开
                     _exitCount += 1
                 Else
+                    _exitCount += 1
                     Log.LogError(exerr)
                 End If
                 GoTo Re
             Catch ex As Exception
+                _exitCount += 1
                 Log.LogError(ex)
                 GoTo Re
             End Try
@@ -220,6 +223,7 @@ Re:
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
+                m_udpRtpListener.Close()
             End If
         End If
         Me.disposedValue = True
@@ -233,7 +237,7 @@ Re:
                 _writer.Write(count)
                 _writer.Write(buf, 0, count)
             Catch ex As Exception
-
+                Log.LogError(ex)
             End Try
 
         End If

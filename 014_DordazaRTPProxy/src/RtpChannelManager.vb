@@ -135,16 +135,20 @@ Public Class RtpChannelManager
     End Sub
 
     ''' <summary>
-    ''' Only packages sitting in the pool stop listening; ones handed out are untouched.
-    ''' Clearing _IsInit lets Init build the pool again.
+    ''' Only packages sitting in the pool stop listening and close their sockets; ones handed out
+    ''' are untouched. Clearing _IsInit lets Init build the pool again on the freed ports.
     ''' </summary>
     Public Sub ReleaseInternal()
-        Dim array As New List(Of Dordaza.RTP.Proxy.RtpChannelPackage)(_queue.ToArray)
-        For Each item As Dordaza.RTP.Proxy.RtpChannelPackage In array
-            item.RtpChannel.StopListening()
-            item.Rtcpchannel.StopListening()
-        Next
-        _queue.Clear()
+        SyncLock _lock
+            Dim array As New List(Of Dordaza.RTP.Proxy.RtpChannelPackage)(_queue.ToArray)
+            For Each item As Dordaza.RTP.Proxy.RtpChannelPackage In array
+                item.RtpChannel.StopListening()
+                item.Rtcpchannel.StopListening()
+                item.RtpChannel.Dispose()
+                item.Rtcpchannel.Dispose()
+            Next
+            _queue.Clear()
+        End SyncLock
         _IsInit = False
     End Sub
 End Class

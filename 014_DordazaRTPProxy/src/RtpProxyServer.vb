@@ -17,7 +17,9 @@ Public Class RtpProxyServer
     Private _portPool As Integer = 100
     Public Sub New()
         ' The configured value replaces the default of 100. A non-numeric setting throws here.
-        _portPool = CType(ConfigurationManager.AppSettings("RtpProxyPortPool"), Integer)
+        If ConfigurationManager.AppSettings("RtpProxyPortPool") IsNot Nothing Then
+            _portPool = CType(ConfigurationManager.AppSettings("RtpProxyPortPool"), Integer)
+        End If
     End Sub
 
     Public Sub ReleaseRtpSession(ByVal sessionId As String) Implements IRtpProxyControl.ReleaseRtpSession

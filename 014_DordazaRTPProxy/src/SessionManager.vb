@@ -94,6 +94,7 @@ Public Class SessionManager
             If Me._sessionDictionary.Count = 0 Then
                 Exit Sub
             End If
+            ReDim array(Me._sessionDictionary.Count - 1)
             Me._sessionDictionary.Values.CopyTo(array, 0)
             Me._sessionDictionary.Clear()
         End SyncLock
@@ -118,6 +119,7 @@ Public Class SessionManager
             If Me._sessionDictionary.Count = 0 Then
                 Return timeOutList
             End If
+            ReDim array(Me._sessionDictionary.Count - 1)
             Me._sessionDictionary.Values.CopyTo(array, 0)
         End SyncLock
         For Each item As RtpSession In array

@@ -13,10 +13,10 @@ Public Class TimestampCounter
     ''' </summary>
     Public Function GetTimespinTotalSeconds() As UInteger
         If Not Me._isStart Then
-            Me._startDateTime = Now
+            Me._startDateTime = Date.UtcNow
             Me._isStart = True
         End If
-        Me._currentDateTime = Now
+        Me._currentDateTime = Date.UtcNow
         Me._currentTimespin = Me._currentDateTime.Subtract(Me._startDateTime)
         Return CType(_currentTimespin.TotalMilliseconds, UInteger)
     End Function
