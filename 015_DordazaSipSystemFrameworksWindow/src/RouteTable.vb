@@ -64,8 +64,8 @@ Public Class RouteTable
     End Function
 
     ''' <summary>
-    ''' Returns Nothing when no route matches. Parsing NextHop throws FormatException if it is
-    ''' not an address.
+    ''' Returns Nothing when no route matches or its interface is not known. Parsing NextHop throws
+    ''' FormatException if it is not an address.
     ''' </summary>
     Public Shared Function GetBestLocalIPAddressEx(remoteIP As System.Net.IPAddress) As IPAddress
         Dim ret As System.Net.IPAddress = Nothing
@@ -78,7 +78,7 @@ Public Class RouteTable
         Dim localIP As System.Net.IPAddress = bestRouteItme.GetInterface(remoteIP)
         Dim nextHopIPAddress As IPAddress = System.Net.IPAddress.Parse(bestRouteItme.NextHop)
         Log.Information("remoteIP=" & remoteIP.ToString())
-        Log.Information("localIp=" & localIP.ToString())
+        Log.Information("localIp=" & Convert.ToString(localIP))
         ret = localIP
 
         Return ret
