@@ -84,8 +84,11 @@ Public MustInherit Class WatchDogBase : Implements IWatchDog, IDisposable
 
     Protected Sub OnSaving()
         ' The timer is disabled before the restart so no later tick starts a second restart while
-        ' in Saving.
-        _state = WatchDogState.Saving
+        ' in Saving. A Stop that came after the timeout was seen leaves the service alone.
+        SyncLock _lock
+            If _state <> WatchDogState.Watching Then Return
+            _state = WatchDogState.Saving
+        End SyncLock
         _eatTimeoutCheckTimer.Enabled = False
         Saving()
     End Sub
