@@ -89,6 +89,25 @@ Public Class RtpProxyTests
     End Sub
 
     <Fact>
+    Public Sub SessionsWhoseIdsShareAHashCodeStaySeparate()
+        Dim seen As New Dictionary(Of Integer, String)
+        Dim i As Integer = 0
+        Do Until seen.ContainsKey(("call" & i).GetHashCode())
+            seen(("call" & i).GetHashCode()) = "call" & i
+            i += 1
+        Loop
+        Dim first As String = seen(("call" & i).GetHashCode()), second As String = "call" & i
+        Dim caller As UdpClient = NewUA(), called As UdpClient = NewUA()
+        Dim toCaller As MirrorMediaData = _proxy.UpdateRtpSession(first, ClientOf("caller", caller))(0)
+        Dim toCalled As MirrorMediaData = _proxy.UpdateRtpSession(first, ClientOf("called", called))(0)
+        _proxy.UpdateRtpSession(second, ClientOf("caller", NewUA()))
+        _proxy.ReleaseRtpSession(second)
+        Latch(caller, EndPointOf(toCalled))
+        Assert.Equal("still relayed", Relay(called, EndPointOf(toCaller), caller, "still relayed"))
+        _proxy.ReleaseRtpSession(first)
+    End Sub
+
+    <Fact>
     Public Sub PingAnswersTheNextNumberAndTimeoutListsOnlySilentConfirmedSessions()
         Assert.Equal(42, _proxy.Ping(41))
         Dim ua As UdpClient = NewUA()

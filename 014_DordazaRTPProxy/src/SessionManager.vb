@@ -4,12 +4,11 @@ Imports Dordaza.RTP.Common
 Imports Dordaza.Sip.SystemFrameworks
 
 ''' <summary>
-''' Sessions are keyed by String.GetHashCode of the id, so two ids with the same hash share one
-''' session.
+''' Sessions are keyed by their id.
 ''' </summary>
 Public Class SessionManager
     Private _lock As New Object
-    Dim _sessionDictionary As New Dictionary(Of Integer, RtpSession)
+    Dim _sessionDictionary As New Dictionary(Of String, RtpSession)
 
     Public ReadOnly Property Count() As Integer
         Get
@@ -25,7 +24,7 @@ Public Class SessionManager
     ''' </summary>
     Public Function UpdateSession(ByVal sessionId As String, ByVal client As UAClient) As IPEndPoint()
         Dim session As RtpSession = Nothing
-        Dim id As Integer = sessionId.GetHashCode
+        Dim id As String = sessionId
 
         SyncLock (Me._lock)
             If _sessionDictionary.ContainsKey(id) Then
@@ -48,7 +47,7 @@ Public Class SessionManager
     ''' </summary>
     Public Sub ReleaseSession(ByVal sessionId As String)
         Dim needDispose As Boolean = False
-        Dim id As Integer = sessionId.GetHashCode
+        Dim id As String = sessionId
         Dim session As RtpSession = Nothing
         SyncLock (Me._lock)
             If (Me._sessionDictionary.ContainsKey(id)) Then
@@ -69,7 +68,7 @@ Public Class SessionManager
     ''' </summary>
     Public Sub ReInviteSession(ByVal sessionId As String)
         Dim needDispose As Boolean = False
-        Dim id As Integer = sessionId.GetHashCode
+        Dim id As String = sessionId
         Dim session As RtpSession = Nothing
         SyncLock (Me._lock)
             If (Me._sessionDictionary.ContainsKey(id)) Then
