@@ -88,15 +88,23 @@ Public Class RtpProxyTests
         _proxy.ReleaseRtpSession("call-2")
     End Sub
 
-    <Fact>
-    Public Sub SessionsWhoseIdsShareAHashCodeStaySeparate()
+    ''' <summary>
+    ''' Two texts, the prefix and a number, with one String.GetHashCode.
+    ''' </summary>
+    Friend Shared Function TextsWithOneHashCode(ByVal prefix As String) As String()
         Dim seen As New Dictionary(Of Integer, String)
         Dim i As Integer = 0
-        Do Until seen.ContainsKey(("call" & i).GetHashCode())
-            seen(("call" & i).GetHashCode()) = "call" & i
+        Do Until seen.ContainsKey((prefix & i).GetHashCode())
+            seen((prefix & i).GetHashCode()) = prefix & i
             i += 1
         Loop
-        Dim first As String = seen(("call" & i).GetHashCode()), second As String = "call" & i
+        Return {seen((prefix & i).GetHashCode()), prefix & i}
+    End Function
+
+    <Fact>
+    Public Sub SessionsWhoseIdsShareAHashCodeStaySeparate()
+        Dim ids As String() = TextsWithOneHashCode("call")
+        Dim first As String = ids(0), second As String = ids(1)
         Dim caller As UdpClient = NewUA(), called As UdpClient = NewUA()
         Dim toCaller As MirrorMediaData = _proxy.UpdateRtpSession(first, ClientOf("caller", caller))(0)
         Dim toCalled As MirrorMediaData = _proxy.UpdateRtpSession(first, ClientOf("called", called))(0)

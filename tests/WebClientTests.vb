@@ -50,16 +50,11 @@ Public Class WebClientTests
         SipUser.Create("mia", "mia-pw", SipUserGroup.GetUserGroupByPublic(), AccountPolicy.GetAccountPolicy(1), nightRates)
         Assert.Equal("2", SipUser.GetUser("mia").UserInfo.Modules("PstnRateGroup"))
 
-        Dim seen As New Dictionary(Of Integer, String)
-        Dim i As Integer = 0
-        Do Until seen.ContainsKey(("user" & i).GetHashCode())
-            seen(("user" & i).GetHashCode()) = "user" & i
-            i += 1
-        Loop
-        Dim first As SipUser = SipUser.Create(seen(("user" & i).GetHashCode()), "pw")
-        Dim second As SipUser = SipUser.Create("user" & i, "pw")
+        Dim names As String() = RtpProxyTests.TextsWithOneHashCode("user")
+        Dim first As SipUser = SipUser.Create(names(0), "pw")
+        Dim second As SipUser = SipUser.Create(names(1), "pw")
         Assert.NotEqual(first.Id, second.Id)
-        Assert.Equal("user" & i, SipUser.GetUser(second.Id).UserName)
+        Assert.Equal(names(1), SipUser.GetUser(second.Id).UserName)
     End Sub
 
     <Fact>
