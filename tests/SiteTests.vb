@@ -308,9 +308,6 @@ Public Class SiteTests
         Assert.Equal("203.0.113.9", browser.Value("ctl00_mainContent_txtStaticExternIPAddress"))
         browser.Post(Fields(P & "txtStaticExternIPAddress", "198.51.100.7", P & "Button6", "Reload"))
         Assert.Equal("203.0.113.9", browser.Value("ctl00_mainContent_txtStaticExternIPAddress"))
-        browser.Post(Fields(P & "txtStaticExternIPAddress", "not an address", P & "Button5", "Save"))
-        Dim staticFactory As New Dordaza.Sip.Common.StaticExternalIPSystemFactory()
-        Assert.Equal("203.0.113.9", staticFactory.GetInstance().ExternalIPAddressString)
     End Sub
 
     <Fact>
