@@ -139,8 +139,6 @@ Public Class SafeDictionary(Of TKey, TValue)
  End Function
 
  Private Function IEnumerable_GetEnumerator() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
-  SyncLock _syncRoot
-   Return New List(Of KeyValuePair(Of TKey, TValue))(_d).GetEnumerator()
-  End SyncLock
+  Return GetEnumerator()
  End Function
 End Class

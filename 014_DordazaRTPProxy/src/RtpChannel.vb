@@ -169,10 +169,8 @@ Re:
             Try
                 channel.m_udpRtpListener.BeginReceive(m_receiveCallBack, channel)
             Catch exerr As SocketException
-                If exerr.ErrorCode = 10054 Then '' 连接已断开
-                    _exitCount += 1
-                Else
-                    _exitCount += 1
+                _exitCount += 1
+                If exerr.ErrorCode <> 10054 Then '' 10054: 连接已断开
                     Log.LogError(exerr)
                 End If
                 GoTo Re

@@ -17,9 +17,8 @@ Public Class RtpProxyServer
     Private _portPool As Integer = 100
     Public Sub New()
         ' The configured value replaces the default of 100. A non-numeric setting throws here.
-        If ConfigurationManager.AppSettings("RtpProxyPortPool") IsNot Nothing Then
-            _portPool = CType(ConfigurationManager.AppSettings("RtpProxyPortPool"), Integer)
-        End If
+        Dim portPool As String = ConfigurationManager.AppSettings("RtpProxyPortPool")
+        If portPool IsNot Nothing Then _portPool = CType(portPool, Integer)
     End Sub
 
     Public Sub ReleaseRtpSession(ByVal sessionId As String) Implements IRtpProxyControl.ReleaseRtpSession

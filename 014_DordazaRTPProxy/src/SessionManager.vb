@@ -88,7 +88,7 @@ Public Class SessionManager
     ''' Each disposal is wrapped in its own try, so one failing session does not stop the rest.
     ''' </summary>
     Public Sub RemoveAllSession()
-        Dim array(Me._sessionDictionary.Count - 1) As RtpSession
+        Dim array() As RtpSession
         SyncLock (Me._lock)
             If Me._sessionDictionary.Count = 0 Then
                 Exit Sub
@@ -113,7 +113,7 @@ Public Class SessionManager
     ''' </summary>
     Public Function GetAllTimeoutSessionList(ByVal timeout As Integer) As System.Collections.Generic.IList(Of String)
         Dim timeOutList As New List(Of String)
-        Dim array(Me._sessionDictionary.Count - 1) As RtpSession
+        Dim array() As RtpSession
         SyncLock (Me._lock)
             If Me._sessionDictionary.Count = 0 Then
                 Return timeOutList
