@@ -1,10 +1,10 @@
 <System.Serializable()> _
 Public Class AccountPolicyItemData
     Private _accountPolicyDetailId As Integer
-    Private _accountExpressionContentType As [String]
-    Private _accountExpressionBody As [String]
-    Private _accountModeExpressionContentType As [String]
-    Private _accountModeExpressionBody As [String]
+    Private _accountExpressionContentType As String
+    Private _accountExpressionBody As String
+    Private _accountModeExpressionContentType As String
+    Private _accountModeExpressionBody As String
 
     Public Property AccountPolicyId() As Integer
     Public Property Priority() As Integer
@@ -22,38 +22,38 @@ Public Class AccountPolicyItemData
         End Set
     End Property
 
-    Public Property AccountExpressionContentType() As [String]
+    Public Property AccountExpressionContentType() As String
         Get
             Return Me._accountExpressionContentType
         End Get
-        Set(ByVal value As [String])
+        Set(ByVal value As String)
             Me._accountExpressionContentType = value
         End Set
     End Property
 
-    Public Property AccountExpressionBody() As [String]
+    Public Property AccountExpressionBody() As String
         Get
             Return Me._accountExpressionBody
         End Get
-        Set(ByVal value As [String])
+        Set(ByVal value As String)
             Me._accountExpressionBody = value
         End Set
     End Property
 
-    Public Property AccountModeExpressionContentType() As [String]
+    Public Property AccountModeExpressionContentType() As String
         Get
             Return Me._accountModeExpressionContentType
         End Get
-        Set(ByVal value As [String])
+        Set(ByVal value As String)
             Me._accountModeExpressionContentType = value
         End Set
     End Property
 
-    Public Property AccountModeExpressionBody() As [String]
+    Public Property AccountModeExpressionBody() As String
         Get
             Return Me._accountModeExpressionBody
         End Get
-        Set(ByVal value As [String])
+        Set(ByVal value As String)
             Me._accountModeExpressionBody = value
         End Set
     End Property
@@ -62,7 +62,7 @@ Public Class AccountPolicyItemData
 
     End Sub
 
-    Public Sub New(ByVal accountPolicyDetailId As Integer, ByVal accountExpressionContentType As [String], ByVal accountExpressionBody As [String], ByVal accountModeExpressionContentType As [String], ByVal accountModeExpressionBody As [String])
+    Public Sub New(ByVal accountPolicyDetailId As Integer, ByVal accountExpressionContentType As String, ByVal accountExpressionBody As String, ByVal accountModeExpressionContentType As String, ByVal accountModeExpressionBody As String)
         _accountPolicyDetailId = accountPolicyDetailId
         _accountExpressionContentType = accountExpressionContentType
         _accountExpressionBody = accountExpressionBody

@@ -118,31 +118,31 @@ Public Class ApplicationConfiguration
 
 
         If m_genericData.publicIP = "" Then
-            Dim tmp As New GenericData()
-            tmp.domain = GetLocalAddressToString()
+            Dim defaults As New GenericData()
+            defaults.domain = GetLocalAddressToString()
 
-            tmp.publicIP = tmp.domain
+            defaults.publicIP = defaults.domain
 
-            tmp.port = 5060
+            defaults.port = 5060
 
             ' SIP timer values, in milliseconds.
-            tmp.t1 = 500
-            tmp.t2 = 4000
-            tmp.t4 = 5000
+            defaults.t1 = 500
+            defaults.t2 = 4000
+            defaults.t4 = 5000
 
-            tmp.maxForward = 70
-            tmp.Version = System.Configuration.ConfigurationManager.AppSettings("Version")
+            defaults.maxForward = 70
+            defaults.Version = System.Configuration.ConfigurationManager.AppSettings("Version")
             ' A Version setting of "1.2" gives "SIP Server 2008 v1.2". A missing setting leaves
             ' the banner ending in "v".
-            tmp.serverBanner = "SIP Server 2008 v" & tmp.Version
+            defaults.serverBanner = "SIP Server 2008 v" & defaults.Version
 
             '2011-05-09
-            tmp.AuthenticationRegister = True
-            tmp.AuthenticationInvite = True
+            defaults.AuthenticationRegister = True
+            defaults.AuthenticationInvite = True
 
-            tmp.IsExistExternalIP = False
+            defaults.IsExistExternalIP = False
 
-            m_genericData = tmp
+            m_genericData = defaults
             _dataProviderControl.Save(m_genericData)
         End If
 

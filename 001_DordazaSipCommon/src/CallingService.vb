@@ -20,7 +20,7 @@ Public Class CallingService
         End Set
     End Property
 
-    Private _PSTNDomesticPrefix As String = "0"
+    Private _PSTNDomesticPrefix As String = _PSTNDomesticPrefixDefault
 
     Public Property PSTNDomesticPrefix() As String
         Get
@@ -57,24 +57,19 @@ Public Class CallingService
     ''' pairing, such as InboundDomain to OutboundDomain, stays Unknown.
     ''' </summary>
     Public Function GetServiceType(ByVal session As CallingSession) As CallingServiceType
-        Dim reval As CallingServiceType = CallingServiceType.Unknown
-
-        If IsSiPDomain(session) Then
-            reval = CallingServiceType.SipDomain
-            Return reval
+        If IsSipDomain(session) Then
+            Return CallingServiceType.SipDomain
         End If
 
         If IsLocalPSTN(session) Then
-            reval = CallingServiceType.DomesticPSTN
-            Return reval
+            Return CallingServiceType.DomesticPSTN
         End If
 
         If IsInternationalPSTN(session) Then
-            reval = CallingServiceType.InternationalPSTN
-            Return reval
+            Return CallingServiceType.InternationalPSTN
         End If
 
-        Return reval
+        Return CallingServiceType.Unknown
     End Function
 
     ''' <summary>
@@ -85,12 +80,12 @@ Public Class CallingService
     Private Function IsLocalPSTN(ByVal session As CallingSession) As Boolean
         'Caller sip call a number 
         If session.Caller.CallingType = CallingType.SipUser AndAlso session.Called.CallingType = CallingType.OutboundDomain _
-            AndAlso IsStartWithZero(session.Called.PublicId) Then
+            AndAlso StartsWithDomesticPrefix(session.Called.PublicId) Then
             Return True
         End If
         'Caller call sip
         If session.Caller.CallingType = CallingType.InboundDomain AndAlso session.Called.CallingType = CallingType.SipUser _
-            AndAlso IsStartWithZero(session.Caller.PublicId) Then
+            AndAlso StartsWithDomesticPrefix(session.Caller.PublicId) Then
             Return True
         End If
         Return False
@@ -99,12 +94,12 @@ Public Class CallingService
     Private Function IsInternationalPSTN(ByVal session As CallingSession) As Boolean
         'Caller sip call a number 
         If session.Caller.CallingType = CallingType.SipUser AndAlso session.Called.CallingType = CallingType.OutboundDomain _
-            AndAlso IsStartWithZeroZero(session.Called.PublicId) Then
+            AndAlso StartsWithInternationalPrefix(session.Called.PublicId) Then
             Return True
         End If
         'Caller call sip
         If session.Caller.CallingType = CallingType.InboundDomain AndAlso session.Called.CallingType = CallingType.SipUser _
-            AndAlso IsStartWithZeroZero(session.Caller.PublicId) Then
+            AndAlso StartsWithInternationalPrefix(session.Caller.PublicId) Then
             Return True
         End If
         Return False
@@ -113,7 +108,7 @@ Public Class CallingService
     ''' <summary>
     ''' The empty Catch turns any exception, such as a missing Caller or Called, into False.
     ''' </summary>
-    Private Function IsSiPDomain(ByVal session As CallingSession) As Boolean
+    Private Function IsSipDomain(ByVal session As CallingSession) As Boolean
         Dim reval As Boolean = False
         Try
             If session.Caller.CallingType = CallingType.SipUser And session.Called.CallingType = CallingType.SipUser Then
@@ -133,13 +128,13 @@ Public Class CallingService
     ''' Domestic means the number starts with the domestic prefix but not the international one.
     ''' With the defaults, "0105551234" gives True, while "0044..." and "5551234" give False.
     ''' </summary>
-    Private Function IsStartWithZero(ByVal callNumber As String) As Boolean
-        If callNumber.StartsWith(_PSTNDomesticPrefix) And Not IsStartWithZeroZero(callNumber) Then
+    Private Function StartsWithDomesticPrefix(ByVal callNumber As String) As Boolean
+        If callNumber.StartsWith(_PSTNDomesticPrefix) And Not StartsWithInternationalPrefix(callNumber) Then
             Return True
         End If
         Return False
     End Function
-    Private Function IsStartWithZeroZero(ByVal callNumber As String) As Boolean
+    Private Function StartsWithInternationalPrefix(ByVal callNumber As String) As Boolean
 
         Return callNumber.StartsWith(_PSTNInternationalPrefix)
     End Function

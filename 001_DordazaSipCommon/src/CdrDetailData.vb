@@ -37,24 +37,23 @@ Public Class CdrDetailData
     End Property
 
     ''' <summary>
-    ''' Values from 0 to 4 are mapped, and anything else becomes -1, before the result is converted
-    ''' to CallingType on return.
+    ''' Values from 0 to 4 are mapped, and anything else becomes Unknown (-1).
     ''' </summary>
     Private Function buildCallingType(ByVal value As Integer) As CallingType
-        Dim result As CallType
+        Dim result As CallingType
         Select Case value
             Case 0
-                result = 0
+                result = CallingType.SipUser
             Case 1
-                result = CallType.Method
+                result = CallingType.Method
             Case 2
-                result = CallType.Get
+                result = CallingType.Get
             Case 3
-                result = 3
+                result = CallingType.Subscribe
             Case 4
-                result = CallType.Let
+                result = CallingType.Let
             Case Else
-                result = -1
+                result = CallingType.Unknown
         End Select
         Return result
     End Function

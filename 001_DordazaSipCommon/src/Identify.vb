@@ -45,7 +45,7 @@ Public Class Identify
 
     Private _Id As Integer
 
-    Public Property [Id]() As Integer
+    Public Property Id() As Integer
         Get
             Return _Id
         End Get

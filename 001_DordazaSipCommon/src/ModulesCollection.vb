@@ -68,14 +68,14 @@ Public Class ModulesItem
         _body = body
     End Sub
 
-    Private _name As [String]
+    Private _name As String
 
 
-    Public Property Name() As [String]
+    Public Property Name() As String
         Get
             Return _name
         End Get
-        Set(value As [String])
+        Set(value As String)
             _name = value
         End Set
     End Property

@@ -8,7 +8,7 @@ Public Class RtpDispenserConfigurationSection
     Inherits ConfigurationSection
 
     <ConfigurationProperty("RtpServers")> _
-    Public ReadOnly Property [RtpServers]() As RtpServerElementCollection
+    Public ReadOnly Property RtpServers() As RtpServerElementCollection
         Get
             ' The indexer key must match the attribute name "RtpServers" exactly, or the
             ' lookup finds no declared property.
@@ -41,11 +41,11 @@ Public Class RtpServerElementCollection
     ''' <summary>
     ''' The configuration system calls this for every server element it reads from the file.
     ''' </summary>
-    Protected Overrides Function [CreateNewElement]() As ConfigurationElement
+    Protected Overrides Function CreateNewElement() As ConfigurationElement
         Return New RtpServerElement()
     End Function
 
-    Protected Overrides Function [GetElementKey](element As ConfigurationElement) As Object
+    Protected Overrides Function GetElementKey(element As ConfigurationElement) As Object
         Return DirectCast(element, RtpServerElement).Name
     End Function
 End Class
@@ -106,11 +106,11 @@ End Class
 Public Class NatRoutingElementCollection
     Inherits ConfigurationElementCollection
 
-    Protected Overrides Function [CreateNewElement]() As ConfigurationElement
+    Protected Overrides Function CreateNewElement() As ConfigurationElement
         Return New NatRoutingElement()
     End Function
 
-    Protected Overrides Function [GetElementKey](element As ConfigurationElement) As Object
+    Protected Overrides Function GetElementKey(element As ConfigurationElement) As Object
         Return CType(element, NatRoutingElement).Id
     End Function
 End Class
@@ -123,7 +123,7 @@ Public Class NatRoutingsConfigurationSection
     Inherits ConfigurationSection
 
     <ConfigurationProperty("NatRoutings")> _
-    Public ReadOnly Property [NatRoutings]() As NatRoutingElementCollection
+    Public ReadOnly Property NatRoutings() As NatRoutingElementCollection
         Get
             Return DirectCast(Me("NatRoutings"), NatRoutingElementCollection)
         End Get

@@ -44,7 +44,7 @@ Public Class User
 
 
 
-    Public Sub New(userName As [String], password As [String], aor As [String], modules As String, userId As Identify, userGroupId As Identify, status As SipUserStatus)
+    Public Sub New(userName As String, password As String, aor As String, modules As String, userId As Identify, userGroupId As Identify, status As SipUserStatus)
         m_UserId = userId
         m_Password = password
         m_UserName = userName
@@ -84,27 +84,27 @@ Public Class User
         Get
             Return m_AOR
         End Get
-        Set(value As [String])
+        Set(value As String)
             ' The setters trim and throw on Nothing. The constructors assign without trimming,
             ' so " bob" passed to a constructor keeps its space.
             m_AOR = value.Trim
         End Set
     End Property
 
-    Public Overridable Property Password() As [String]
+    Public Overridable Property Password() As String
         Get
             Return m_Password
         End Get
-        Set(value As [String])
+        Set(value As String)
             m_Password = value.Trim
         End Set
     End Property
 
-    Public Overridable Property UserName() As [String]
+    Public Overridable Property UserName() As String
         Get
             Return m_UserName
         End Get
-        Set(value As [String])
+        Set(value As String)
             m_UserName = value.Trim
         End Set
     End Property
@@ -154,7 +154,7 @@ Public Class User
     Public Overridable Property StatusValue() As Integer
         Get
             ' Returns the enum's underlying value, while the setter maps only 1 to Actived.
-            Return CType(Status, Int32)
+            Return Status
 
         End Get
         Set(value As Integer)

@@ -12,11 +12,11 @@ Public Class UserConfigScript
     Private _IsOnBusyForward As Boolean = False
     '忙时转机
 
-    Private _TermlessForwardUri As [String] = ""
+    Private _TermlessForwardUri As String = ""
     '立刻转机地址
-    Private _NoAnserForwardUri As [String] = ""
+    Private _NoAnserForwardUri As String = ""
     '无应答转机地址
-    Private _OnBusyForwardUri As [String] = ""
+    Private _OnBusyForwardUri As String = ""
     '忙时转机地址
 
 
@@ -24,7 +24,7 @@ Public Class UserConfigScript
     End Sub
 
 
-    Public Sub New(isTermlessForward As Boolean, isNoAnserForward As Boolean, isOnBusyForward As Boolean, termlessForwardUri As [String], noAnserForwardUri As [String], onBusyForwardUri As [String])
+    Public Sub New(isTermlessForward As Boolean, isNoAnserForward As Boolean, isOnBusyForward As Boolean, termlessForwardUri As String, noAnserForwardUri As String, onBusyForwardUri As String)
         _IsTermlessForward = isTermlessForward
         _IsNoAnserForward = isNoAnserForward
         _IsOnBusyForward = isOnBusyForward
@@ -63,31 +63,31 @@ Public Class UserConfigScript
         End Set
     End Property
 
-    Public Property TermlessForwardUri() As [String]
+    Public Property TermlessForwardUri() As String
         Get
             Return _TermlessForwardUri
         End Get
-        Set(value As [String])
+        Set(value As String)
             ' The property setters store values as given without adding "sip:", so values set
             ' here must already carry the scheme.
             _TermlessForwardUri = value
         End Set
     End Property
 
-    Public Property NoAnserForwardUri() As [String]
+    Public Property NoAnserForwardUri() As String
         Get
             Return _NoAnserForwardUri
         End Get
-        Set(value As [String])
+        Set(value As String)
             _NoAnserForwardUri = value
         End Set
     End Property
 
-    Public Property OnBusyForwardUri() As [String]
+    Public Property OnBusyForwardUri() As String
         Get
             Return _OnBusyForwardUri
         End Get
-        Set(value As [String])
+        Set(value As String)
             _OnBusyForwardUri = value
         End Set
     End Property

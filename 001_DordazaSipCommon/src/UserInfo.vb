@@ -118,9 +118,7 @@ Public Class UserInfo
     End Function
 
     Private Function GetModules() As String
-        Dim items As ModulesItem() = Modules.GetValues()
-        Dim value As String = ser.Serialize(items)
-        Return value
+        Return ser.Serialize(Modules.GetValues())
     End Function
 
 

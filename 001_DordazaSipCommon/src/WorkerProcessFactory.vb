@@ -5,7 +5,6 @@ Public Class WorkerProcessFactory
     ''' caller must set one through ISetupWorkerControl before use.
     ''' </summary>
     Public Shared Function GetInstance() As WorkerProcessControl
-        Dim bff As New WorkerProcessControl
-        Return bff
+        Return New WorkerProcessControl
     End Function
 End Class
