@@ -28,17 +28,17 @@ Public Class WatchDogService
     Public Sub CustomCommand(ByVal command As Integer) Implements IWindowsService.CustomCommand
         Try
             Select Case command
-                Case 150
+                Case Dordaza.WatchDog.Core.Command.Start
                     ' Before Start creates the watchdog the field is Nothing, so these calls
                     ' throw and are only logged.
                     _watchdog.Start()
-                Case 160
+                Case Dordaza.WatchDog.Core.Command.Eat
                     _watchdog.Eat()
-                Case 170
+                Case Dordaza.WatchDog.Core.Command.Stop
                     _watchdog.Stop()
-                Case 180
+                Case Dordaza.WatchDog.Core.Command.StatusReport_Free
                     _watchdog.SendStatus(Dordaza.WatchDog.Core.ServiceStatus.Sip_Running)
-                Case 190
+                Case Dordaza.WatchDog.Core.Command.StatusReport_Busy
                     _watchdog.SendStatus(Dordaza.WatchDog.Core.ServiceStatus.Sip_NotRunning)
                 Case Else
                     Log.WriteEntry("非法command参数:" & command, TraceEventType.Error)
