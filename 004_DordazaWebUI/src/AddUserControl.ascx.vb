@@ -22,8 +22,7 @@ Partial Class UserModules_CallForward_AddUserControl
         sysScript.IsTermlessForward = Me.checkTermlessForward.Checked
         ' The sip: prefix is added even when forwarding is unchecked.
         sysScript.TermlessForwardUri = "sip:" & Me.txtTermlessForwardUri.Text
-        Dim a_Script As String = UserModules_CallForward_AddUserControl.ser.Serialize(sysScript)
-        user.Modules("CallingForward") = a_Script
+        user.Modules("CallingForward") = ser.Serialize(sysScript)
 
         '添加帐户
         Dim account As New Dordaza.WebSite.Client.Bank()

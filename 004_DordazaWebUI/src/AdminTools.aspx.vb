@@ -6,8 +6,6 @@ Imports System.Web.UI
 Imports Dordaza.WebSite.Client
 Imports System
 Imports System.Web.UI.WebControls
-Imports System.Web.UI.WebControls.WebControl
-Imports Dordaza.Sip.Common.LIB
 
 Partial Public Class AdminTools
     Inherits System.Web.UI.Page
@@ -26,9 +24,7 @@ Partial Public Class AdminTools
     Protected Sub SaveButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
         'check password
         If FormsAuthentication.Authenticate(Me.User.Identity.Name, txtOldPassword.Text.Trim()) = True Then
-            Dim _encryptPassword = FormsAuthentication.HashPasswordForStoringInConfigFile(txtNewPassword.Text.Trim(), "SHA1")
-            Dim rst = ChangePassword(Me.User.Identity.Name, txtNewPassword.Text.Trim)
-            If rst Then
+            If ChangePassword(Me.User.Identity.Name, txtNewPassword.Text.Trim) Then
                 lblMessage.Text = Resources.Resource1.Succeed
             Else
                 lblMessage.Text = CStr(GetLocalResourceObject("ChangPasswordFailt"))
@@ -44,7 +40,6 @@ Partial Public Class AdminTools
     Private Function ChangePassword(ByVal name As String, ByVal newPassword As String) As Boolean
         If name IsNot Nothing AndAlso newPassword IsNot Nothing Then
 
-            Dim filePath As String = Server.MapPath("web.config")
             Dim config As System.Configuration.Configuration = WebConfigurationManager.OpenWebConfiguration("~")
 
             Dim section As AuthenticationSection = DirectCast(config.GetSection("system.web/authentication"), AuthenticationSection)

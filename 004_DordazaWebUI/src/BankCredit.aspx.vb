@@ -23,14 +23,14 @@ Public Class BankCredit
                 Exit Sub
             End If
 
-            Dim userId As Integer = sipUser.BankAccountId
+            Dim accountId As Integer = sipUser.BankAccountId
 
             Dim bank As New Bank
             ' This is read before crediting so the panel can show the balance from before this
             ' top-up beside the new one.
-            oldBalance = bank.GetBalance(userId)
-            bank.Credit(userId, txtAmount.Text.Trim)
-            balance = bank.GetBalance(userId)
+            oldBalance = bank.GetBalance(accountId)
+            bank.Credit(accountId, txtAmount.Text.Trim)
+            balance = bank.GetBalance(accountId)
             ShowMessage(GetLocalResourceObject("ResultOK"))
             Panel1.Visible = True
             lblUserName.Text = sipUser.UserName
