@@ -3,14 +3,14 @@ Imports System.Net
 Imports System.Text.RegularExpressions
 
 ''' <summary>
-''' The admin site started by 004_DordazaWebUI/host/start (SIP server stand-in on tests/data,
+''' The admin site started by DordazaWebUI/host/start (SIP server stand-in on tests/data,
 ''' mono-fastcgi-server4, nginx) and stopped by host/stop.
 ''' </summary>
 Public Class SiteFixture
     Implements IDisposable
 
     Private _run As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "site-" & Guid.NewGuid().ToString("N"))).FullName
-    Private Shared ReadOnly Host As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "004_DordazaWebUI", "host"))
+    Private Shared ReadOnly Host As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "DordazaWebUI", "host"))
 
     Private Sub RunHost(ByVal script As String)
         Dim info As New ProcessStartInfo("bash", Path.Combine(Host, script))

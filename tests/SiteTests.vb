@@ -312,7 +312,7 @@ Public Class SiteTests
 
     <Fact>
     Public Sub AdminPasswordIsChangedAndAWrongOldOneRefused()
-        Dim webConfig As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "004_DordazaWebUI", "src", "web.config"))
+        Dim webConfig As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "DordazaWebUI", "src", "web.config"))
         Dim original As Byte() = IO.File.ReadAllBytes(webConfig)
         Try
             Dim browser As SiteClient = SiteClient.SignedIn()
