@@ -37,7 +37,7 @@ Public MustInherit Class WatchDogBase : Implements IWatchDog, IDisposable
     ''' Value is in seconds and is compared with the elapsed seconds on each timer tick under the
     ''' same lock.
     ''' </summary>
-    Public Property Timout() As Integer
+    Public Property Timeout() As Integer
         Get
             SyncLock _lock
                 Return _timeout
@@ -56,7 +56,7 @@ Public MustInherit Class WatchDogBase : Implements IWatchDog, IDisposable
     ''' </summary>
     Private Sub _eatTimeoutCheckTimer_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles _eatTimeoutCheckTimer.Elapsed
         Try
-            Dim fl As Boolean = False
+            Dim timedOut As Boolean = False
             SyncLock _lock
                 If _state <> WatchDogState.Watching Then
                     Return
@@ -67,12 +67,12 @@ Public MustInherit Class WatchDogBase : Implements IWatchDog, IDisposable
                 If elapse > _timeout Then
                     Log.WriteEntry("已经有太久没Eat....饥饿超时Timeout.....", TraceEventType.Warning, 1048)
                     OnEatTimeout()
-                    fl = True
+                    timedOut = True
                 End If
             End SyncLock
             ' The restart runs outside the lock, so a slow StopService or ReStartService does not
             ' hold up Eat, Stop or Start.
-            If fl Then '如果超时就重起Service
+            If timedOut Then '如果超时就重起Service
                 OnSaving()
             End If
             '没有超时就不做任何事情

@@ -14,7 +14,7 @@ Public Class SipServerWatchDog
 
     Public Sub New()
         Dim timeout As String = ConfigurationManager.AppSettings("WatchDogTimeout")
-        If timeout IsNot Nothing Then Timout = CInt(timeout)
+        If timeout IsNot Nothing Then Me.Timeout = CInt(timeout)
     End Sub
 
     Public Sub SendStatus(ByVal status As Dordaza.WatchDog.Core.ServiceStatus)
