@@ -23,15 +23,15 @@ Public Class Cdr
     Public Function GetCdr(ByVal year As Integer, ByVal month As Integer, ByVal userName As String, ByVal callingType As Integer) As IList(Of Dordaza.Sip.Common.UserCallDetailData)
         ' Starts empty so that an unknown user name still yields an empty list.
         Dim result As IList(Of UserCallDetailData) = New List(Of UserCallDetailData)
-        Dim groupser As Dordaza.WebSite.Client.SipUserGroup = Dordaza.WebSite.Client.SipUserGroup.GetUserGroupByPublic()
+        Dim userGroup As Dordaza.WebSite.Client.SipUserGroup = Dordaza.WebSite.Client.SipUserGroup.GetUserGroupByPublic()
         Dim userCallType As Dordaza.Sip.Common.CallingType
         ' Codes 0–3 map to CallingType. Only 0 (user) and 1 (enterprise) fetch records. For 2,
         ' 3 or any other value the empty list is returned.
         Select Case callingType
             Case 0
                 userCallType = Dordaza.Sip.Common.CallingType.User
-                If groupser IsNot Nothing Then
-                    Dim user As Dordaza.WebSite.Client.SipUser = groupser.GetUser(userName)
+                If userGroup IsNot Nothing Then
+                    Dim user As Dordaza.WebSite.Client.SipUser = userGroup.GetUser(userName)
                     If user IsNot Nothing Then
                         result = user.GetCdr(year, month)
                     End If
@@ -65,14 +65,14 @@ Public Class Cdr
     End Function
     Public Function GetCdr(ByVal year As Integer, ByVal month As Integer, ByVal day As Integer, ByVal userName As String, ByVal callingType As Integer) As IList(Of Dordaza.Sip.Common.UserCallDetailData)
         Dim result As IList(Of UserCallDetailData) = New List(Of UserCallDetailData)
-        Dim groupser As Dordaza.WebSite.Client.SipUserGroup = Dordaza.WebSite.Client.SipUserGroup.GetUserGroupByPublic()
+        Dim userGroup As Dordaza.WebSite.Client.SipUserGroup = Dordaza.WebSite.Client.SipUserGroup.GetUserGroupByPublic()
         Dim userCallType As Dordaza.Sip.Common.CallingType
         ' Same mapping as the monthly overload, narrowed to a single day.
         Select Case callingType
             Case 0
                 userCallType = Dordaza.Sip.Common.CallingType.User
-                If groupser IsNot Nothing Then
-                    Dim user As Dordaza.WebSite.Client.SipUser = groupser.GetUser(userName)
+                If userGroup IsNot Nothing Then
+                    Dim user As Dordaza.WebSite.Client.SipUser = userGroup.GetUser(userName)
                     If user IsNot Nothing Then
                         result = user.GetCdr(year, month, day)
                     End If
