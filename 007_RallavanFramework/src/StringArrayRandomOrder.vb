@@ -52,15 +52,15 @@ Public Class RandomOrder(Of T)
     End Function
 
     ' 배열의 교환
-    Private Shared Sub Swap(ByVal portArray() As T, ByVal currentPoint As Integer, ByVal currnetMaxPoint As Integer)
+    Private Shared Sub Swap(ByVal portArray() As T, ByVal currentPoint As Integer, ByVal currentMaxPoint As Integer)
 
         ' portArray의 currentPoint번째 값과 portArray의 currnetMaxPoint번째 값을 교환한다.
 
         Dim tempValue As T 'swap을 위한 임시 변수
         ' When currentPoint equals the max index, this leaves the element in place.
         tempValue = portArray(currentPoint)
-        portArray(currentPoint) = portArray(currnetMaxPoint)
-        portArray(currnetMaxPoint) = tempValue
+        portArray(currentPoint) = portArray(currentMaxPoint)
+        portArray(currentMaxPoint) = tempValue
 
     End Sub
 End Class
