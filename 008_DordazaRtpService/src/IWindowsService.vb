@@ -3,6 +3,6 @@
 ''' </summary>
 Public Interface IWindowsService
     Sub Init()
-    Sub [Start]()
+    Sub Start()
     Sub [Stop]()
 End Interface
