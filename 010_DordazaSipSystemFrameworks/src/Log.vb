@@ -19,11 +19,7 @@ Public Class Log
 
         ' The stack trace is empty for an exception that was never thrown, so the text then ends
         ' with a line break.
-        Dim sErr As String = sb.Append(ex.Message).Append(vbCrLf).Append(ex.StackTrace).ToString()
-
-        sb = Nothing
-
-        Return sErr
+        Return sb.Append(ex.Message).Append(vbCrLf).Append(ex.StackTrace).ToString()
     End Function
 
     Public Shared Sub LogError(ByVal message As String)
@@ -33,15 +29,11 @@ Public Class Log
 
     Public Shared Sub LogError(ByVal message As String, ByVal ex As Exception)
         ' ex must not be Nothing, because FormatException reads its Message.
-        Dim err As String = message + " " + FormatException(ex)
-
-        _log.WriteEntry(err, TraceEventType.Error)
+        _log.WriteEntry(message + " " + FormatException(ex), TraceEventType.Error)
     End Sub
 
     Public Shared Sub LogError(ByVal ex As Exception)
-        Dim err As String = FormatException(ex)
-
-        _log.WriteEntry(err, TraceEventType.Error)
+        _log.WriteEntry(FormatException(ex), TraceEventType.Error)
     End Sub
 
     Public Shared Sub WriteEntry(ByVal message As String, ByVal type As TraceEventType)

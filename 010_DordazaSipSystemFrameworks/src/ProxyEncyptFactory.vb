@@ -4,22 +4,22 @@ Public Class ProxyEncyptFactory
  Private Shared _SipMessageEncrypt As ProxyEncrypt
  Private Shared _SipMediaEncrypt As ProxyEncrypt
  Shared Sub New()
-  Dim _SipMessageKey As String = ""
-  Dim _RtpMediaKey As String = ""
+  Dim sipMessageKey As String = ""
+  Dim rtpMediaKey As String = ""
   Dim RtpMediaWhiteIplistFileName As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "MediaWriteIpList.xml")
   Dim SipMessageWhiteIplistFileName As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "MessageWriteIpList.xml")
   Dim RtpMediaWhiteIpList As WhiteIpListXml = Nothing
   Dim SipMessageWhiteIpList As WhiteIpListXml = Nothing
   Try
-   _SipMessageKey = ConfigurationManager.AppSettings("SipMessageKey")
-   _RtpMediaKey = ConfigurationManager.AppSettings("RtpMediaKey")
+   sipMessageKey = ConfigurationManager.AppSettings("SipMessageKey")
+   rtpMediaKey = ConfigurationManager.AppSettings("RtpMediaKey")
    RtpMediaWhiteIpList = New WhiteIpListXml(RtpMediaWhiteIplistFileName)
    SipMessageWhiteIpList = New WhiteIpListXml(SipMessageWhiteIplistFileName)
   Catch ex As Exception
    Log.LogError(ex)
   End Try
-  _SipMessageEncrypt = New ProxyEncrypt(_SipMessageKey, SipMessageWhiteIpList)
-  _SipMediaEncrypt = New ProxyEncrypt(_RtpMediaKey, RtpMediaWhiteIpList)
+  _SipMessageEncrypt = New ProxyEncrypt(sipMessageKey, SipMessageWhiteIpList)
+  _SipMediaEncrypt = New ProxyEncrypt(rtpMediaKey, RtpMediaWhiteIpList)
  End Sub
  Public Shared Function GetSipMessageEncryptInstance() As ProxyEncrypt
   Return _SipMessageEncrypt

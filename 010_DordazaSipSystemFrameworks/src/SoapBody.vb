@@ -6,19 +6,19 @@ Public Class SoapBody
 
     Sub New()
 
-        Dim _s As New Xml.XmlDocument()
-        _s.AppendChild(_s.CreateXmlDeclaration("1.0", "utf-8", Nothing))
-        Dim _sEnvelope As Xml.XmlNode = _s.CreateElement("s", "Envelope", "http://schemas.xmlsoap.org/soap/envelope/")
-        Dim _s_encodingStyle As Xml.XmlAttribute = _s.CreateAttribute("s", "encodingStyle", "http://schemas.xmlsoap.org/soap/envelope/")
-        _s_encodingStyle.Value = "http://schemas.xmlsoap.org/soap/encoding/"
-        _sEnvelope.Attributes.Append(_s_encodingStyle)
-        _s.AppendChild(_sEnvelope)
+        Dim document As New Xml.XmlDocument()
+        document.AppendChild(document.CreateXmlDeclaration("1.0", "utf-8", Nothing))
+        Dim envelope As Xml.XmlNode = document.CreateElement("s", "Envelope", "http://schemas.xmlsoap.org/soap/envelope/")
+        Dim encodingStyle As Xml.XmlAttribute = document.CreateAttribute("s", "encodingStyle", "http://schemas.xmlsoap.org/soap/envelope/")
+        encodingStyle.Value = "http://schemas.xmlsoap.org/soap/encoding/"
+        envelope.Attributes.Append(encodingStyle)
+        document.AppendChild(envelope)
 
-        Dim bodyElement As Xml.XmlElement = _s.CreateElement("s", "Body", "http://schemas.xmlsoap.org/soap/envelope/")
-        _sEnvelope.AppendChild(bodyElement)
+        Dim bodyElement As Xml.XmlElement = document.CreateElement("s", "Body", "http://schemas.xmlsoap.org/soap/envelope/")
+        envelope.AppendChild(bodyElement)
 
         Me._body = bodyElement
-        Me._xmldoc = _s
+        Me._xmldoc = document
     End Sub
 
     Public Function CreateBodyEletement(ByVal prefix As String, ByVal name As String, ByVal namespaceURI As String) As Xml.XmlElement

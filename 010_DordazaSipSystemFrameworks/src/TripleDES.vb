@@ -9,14 +9,12 @@ Public Class TripleDES
         ' Déclaration d'un objet TripleDESCryptoServiceProvider utilisé pour chiffrer la valeur
         Dim cryptoProvider As New TripleDESCryptoServiceProvider
         ' Récupération du mot de passe et du vecteur d'initialisation
-        Dim strKey As String = keys
         ' Conversion de la valeur à chiffrer et du mot de passe en byte[]
         ' Le vecteur d'initialisation est également converti en byte[]
         '! Attention : comme la clé est une tableau de byte de 24, le mot 
         ' de passe doit comporter au moins 24 caractères ; seuls les 24 premiers sont utilisés.
-        Dim strIV As String = _iv
-        Dim modifiedSecretKey() As Byte = Encoding.ASCII.GetBytes(strKey.Substring(0, 24).ToCharArray)
-        Dim IV() As Byte = Encoding.ASCII.GetBytes(strIV.Substring(0, 8).ToCharArray)
+        Dim modifiedSecretKey() As Byte = Encoding.ASCII.GetBytes(keys.Substring(0, 24).ToCharArray)
+        Dim IV() As Byte = Encoding.ASCII.GetBytes(_iv.Substring(0, 8).ToCharArray)
         ' Transformation du mot de passe en clé de cryptage
         Dim transform As ICryptoTransform = cryptoProvider.CreateEncryptor(modifiedSecretKey, IV)
 
@@ -35,9 +33,8 @@ Public Class TripleDES
         encStream.Close()
 
         ' Retour de la transformation du tableau de byte chiffré en base64string
-        Dim strRet As String = Convert.ToBase64String(stream.ToArray)
         '  Return The Triple DES Encrypted Value
-        Return strRet
+        Return Convert.ToBase64String(stream.ToArray)
     End Function
 
     Public Function DecryptTextFromMemory(ByVal Data As Byte(), ByVal Key() As Byte, ByVal IV() As Byte) As String
@@ -66,12 +63,9 @@ Public Class TripleDES
     End Function
 
     Public Function Decrypt(ByVal cryptograph As String, ByVal keys As String) As String
-        Dim strIV As String = _iv
-        Dim strPassword As String = keys
-        Dim modifiedSecretKey() As Byte = System.Text.Encoding.ASCII.GetBytes(strPassword.Substring(0, 24).ToCharArray)
-        Dim IV() As Byte = System.Text.Encoding.ASCII.GetBytes(strIV.Substring(0, 8).ToCharArray)
+        Dim modifiedSecretKey() As Byte = System.Text.Encoding.ASCII.GetBytes(keys.Substring(0, 24).ToCharArray)
+        Dim IV() As Byte = System.Text.Encoding.ASCII.GetBytes(_iv.Substring(0, 8).ToCharArray)
         Dim encodedBytes() As Byte = Convert.FromBase64String(cryptograph)
-        Dim text As String = DecryptTextFromMemory(encodedBytes, modifiedSecretKey, IV)
-        Return text
+        Return DecryptTextFromMemory(encodedBytes, modifiedSecretKey, IV)
     End Function
 End Class
