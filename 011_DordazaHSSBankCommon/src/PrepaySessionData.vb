@@ -86,7 +86,7 @@ Public Class PrepaySessionData
     Public Overrides Function Equals(ByVal obj As Object) As Boolean
         Dim flag As Boolean = False
         Try
-            If obj Is Nothing = False Then
+            If obj IsNot Nothing Then
 
                 ' A non-PrepaySessionData argument makes CType throw; the catch logs it and the
                 ' method returns False.
