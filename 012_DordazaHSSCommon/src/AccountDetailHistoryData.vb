@@ -199,9 +199,8 @@ Public Class AccountDetailHistoryData
         End Set
     End Property
     ''' <summary>
-    ''' Maps stored codes 0 to 4 onto named CallingType members. Any other code becomes -1 converted
-    ''' to CallingType, not Unknown. For example, a stored 9 reads back as -1. Returning -1 here
-    ''' compiles only while implicit narrowing conversions are allowed.
+    ''' Maps stored codes 1 to 4 onto named CallingType members. 0 and any other code become Unknown
+    ''' (-1); for example, a stored 9 reads back as -1.
     ''' </summary>
     Private Function buildCallingType(ByVal value As Integer) As CallingType
         Select Case value
@@ -216,7 +215,7 @@ Public Class AccountDetailHistoryData
             Case 4
                 Return CallingType.Let
             Case Else
-                Return -1
+                Return CallingType.Unknown
         End Select
     End Function
 	

@@ -4,6 +4,6 @@
 Public Enum AccountSessionStatus
     Early
     Initialized
-    [Start]
-    [Terminate]
+    Start
+    Terminate
 End Enum

@@ -4,7 +4,7 @@
 ''' </summary>
 Public Interface IAccountSession
     Sub Init()
-    Sub [Start](ByVal request As AccountingStartRequestData)
+    Sub Start(ByVal request As AccountingStartRequestData)
     Sub [Stop](ByVal request As AccountingStopRequestData)
     Sub Cancel()
     Sub Close()

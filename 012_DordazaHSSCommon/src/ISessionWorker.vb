@@ -4,7 +4,7 @@
 Public Interface ISessionWorker
     Event Kill(ByVal sender As Object, ByVal e As EventArgs)
     Sub Init(ByVal session As IAccountSession)
-    Sub [Start](ByVal request As AccountingStartRequestData)
+    Sub Start(ByVal request As AccountingStartRequestData)
     Sub [Stop](ByVal request As AccountingStopRequestData)
     Sub Undo()
     Sub Close()
