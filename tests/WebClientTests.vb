@@ -175,7 +175,7 @@ Public Class WebClientTests
         Dim group As SipUserGroup = SipUserGroup.GetUserGroupByPublic()
         Dim details As New UserCallDetails()
         Assert.Single(details.GetUserGroupCdr(group.Id, New Date(2025, 1, 1), New Date(2025, 2, 1)))
-        details.DelteteCDR(New Date(2026, 1, 1))
+        details.DeleteCDR(New Date(2026, 1, 1))
         Assert.Empty(details.GetUserGroupCdr(group.Id, New Date(2025, 1, 1), New Date(2025, 2, 1)))
         Assert.Equal(3, details.GetUserGroupCdr(group.Id, New Date(2026, 1, 1), New Date(2027, 1, 1)).Count)
     End Sub

@@ -52,8 +52,7 @@ Public Class PstnRateGroupManager
     ''' Only pstnGroupId and the id reach the rate system.
     ''' </summary>
     Public Sub Delete(ByVal pstnGroupId As Integer, ByVal rate As PstnGeneralRate, ByVal Prefix As String, ByVal UnitPrice As Decimal, ByVal Unit As Integer, ByVal Location As String, ByVal id As Integer)
-        Dim rateInfo As PstnGeneralRate = BuildRate(Prefix, UnitPrice, Unit, Location, id)
-        _work.Delete(pstnGroupId, rateInfo.Id)
+        _work.Delete(pstnGroupId, id)
     End Sub
     Public Function GetPstnRateGroupList() As IList(Of PstnRateGroupData)
         Return _work.GetPstnRateGroup()

@@ -12,9 +12,9 @@ Public Class Service
     ''' </summary>
     Public Shared Function IsAvailable() As Boolean
         Dim available As Boolean = False
-        Dim processCtrol As IWorkerProcessControl = WorkerProcessFactory.GetInstance()
+        Dim processControl As IWorkerProcessControl = WorkerProcessFactory.GetInstance()
         Try
-            processCtrol.GetServiceStatus()
+            processControl.GetServiceStatus()
             available = True
         Catch exp As Net.Sockets.SocketException
             Log.LogError(exp)

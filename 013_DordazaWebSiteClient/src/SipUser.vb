@@ -29,7 +29,7 @@ Public Class SipUser
         Get
             If _pstnRateGroup Is Nothing Then
                 If _userInfo.Modules("PstnRateGroup") Is Nothing Then
-                    _userInfo.Modules("PstnRateGroup") = CStr(1)
+                    _userInfo.Modules("PstnRateGroup") = "1"
                 End If
                 _pstnRateGroup = Client.PstnRateGroup.GetPstnRateGroup(_userInfo.Modules("PstnRateGroup"))
             End If
@@ -44,7 +44,7 @@ Public Class SipUser
     End Property
     Dim _userInfo As UserInfo
     Dim _userGroup As SipUserGroup = Nothing
-    Dim _accountPoilcy As AccountPolicy = Nothing
+    Dim _accountPolicy As AccountPolicy = Nothing
     Dim _authorization As Authorization
 
     ''' <summary>
@@ -72,20 +72,17 @@ Public Class SipUser
     Private Function InitUserConfigScript(ByVal info As UserInfo) As UserConfigScript
         If info.Modules("CallingForward") Is Nothing Then
             Dim scripts As New UserConfigScript
-            Dim xml As String = ser.Serialize(scripts)
-            _userInfo.Modules("CallingForward") = xml
+            _userInfo.Modules("CallingForward") = ser.Serialize(scripts)
             Return scripts
         End If
-        Dim xmlstring As String = info.Modules("CallingForward")
-        Return ser.Deserialize(xmlstring)
+        Return ser.Deserialize(info.Modules("CallingForward"))
     End Function
 
     ''' <summary>
     ''' Forwarding changes live only in _userConfigScript until Update calls this.
     ''' </summary>
     Private Sub SaveUserConfigScript()
-        Dim xml As String = ser.Serialize(_userConfigScript)
-        _userInfo.Modules("CallingForward") = xml
+        _userInfo.Modules("CallingForward") = ser.Serialize(_userConfigScript)
     End Sub
 
     ''' <summary>
@@ -216,18 +213,18 @@ Public Class SipUser
         Get
             ' A missing "AccountPolicy" entry is set to "1" before loading, so policy 1 is the
             ' fallback here. Create defaults to policy 2.
-            If _accountPoilcy Is Nothing Then
+            If _accountPolicy Is Nothing Then
                 If _userInfo.Modules("AccountPolicy") Is Nothing Then
-                    _userInfo.Modules("AccountPolicy") = CStr(1)
+                    _userInfo.Modules("AccountPolicy") = "1"
                 End If
-                _accountPoilcy = Client.AccountPolicy.GetAccountPolicy(_userInfo.Modules("AccountPolicy"))
+                _accountPolicy = Client.AccountPolicy.GetAccountPolicy(_userInfo.Modules("AccountPolicy"))
             End If
-            Return _accountPoilcy
+            Return _accountPolicy
         End Get
         Set(ByVal value As AccountPolicy)
             ' Nothing is ignored. Otherwise the policy id goes into Modules at once, as a string.
             If Not value Is Nothing Then
-                _accountPoilcy = value
+                _accountPolicy = value
                 _userInfo.Modules("AccountPolicy") = CStr(value.Id)
             End If
 
@@ -280,8 +277,7 @@ Public Class SipUser
     ''' </summary>
     Public ReadOnly Property Balance() As Decimal
         Get
-            Dim accountId As Integer = BankAccountId
-            Return _bank.GetBalance(accountId)
+            Return _bank.GetBalance(BankAccountId)
         End Get
     End Property
 
@@ -380,8 +376,8 @@ Public Class SipUser
     ''' <remarks></remarks>
     Public Shared Function Create(ByVal username As String, ByVal password As String, ByVal sipuserGroup As SipUserGroup, ByVal accountPolicy As AccountPolicy, ByVal pstnRateGroup As PstnRateGroup) As SipUser
         ' A new bank account is created for each user, before the user record is stored.
-        Dim _bank As Bank = New Bank
-        Dim bankAccountid As Integer = _bank.CreateAccountId()
+        Dim bank As Bank = New Bank
+        Dim bankAccountid As Integer = bank.CreateAccountId()
         Return Create(username, password, sipuserGroup, accountPolicy, pstnRateGroup, bankAccountid)
     End Function
 
@@ -396,9 +392,9 @@ Public Class SipUser
     Public Shared Function Create(ByVal username As String, ByVal password As String, ByVal sipUserGroup As SipUserGroup, ByVal accountPolicy As AccountPolicy, ByVal pstnRateGroup As PstnRateGroup, ByVal bankAccountId As Integer) As SipUser
         ' The domain comes from the running service. Example: username "1001" becomes "1001@"
         ' followed by that domain.
-        Dim processCtrol As IWorkerProcessControl = WorkerProcessFactory.GetInstance()
-        Dim generalData As GenericData = processCtrol.GetGenericData()
-        Dim domain As String = username + "@" + generalData.domain
+        Dim processControl As IWorkerProcessControl = WorkerProcessFactory.GetInstance()
+        Dim generalData As GenericData = processControl.GetGenericData()
+        Dim addressOfRecord As String = username + "@" + generalData.domain
         ' The id is derived from the username's String.GetHashCode value, moved on past ids that
         ' another user already has.
         Dim userId As Identify = Dordaza.Sip.Common.Identify.NewIdentify(username.GetHashCode())
@@ -406,7 +402,7 @@ Public Class SipUser
             userId = Dordaza.Sip.Common.Identify.NewIdentify(userId.Id + 1)
         End While
         ' New users always start as Active.
-        Dim userData As User = New User(username, password, domain, "", userId, sipUserGroup.Id, SipUserStatus.Active)
+        Dim userData As User = New User(username, password, addressOfRecord, "", userId, sipUserGroup.Id, SipUserStatus.Active)
         Dim newUser As SipUser = New SipUser(New UserInfo(userData))
         ' The bank, policy and rate group ids are written into Modules here, before AddUser
         ' stores the record.
@@ -423,12 +419,12 @@ Public Class SipUser
 
     Private Function GetCdrCore(ByVal startDateTime As DateTime, ByVal endDateTime As DateTime, ByVal callingWay As CallingWay) As IList(Of UserCallDetailData)
         Dim userCdrs As UserCallDetails = New UserCallDetails
-        Return userCdrs.GetUserCdr(Id, 0, startDateTime, endDateTime, callingWay)
+        Return userCdrs.GetUserCdr(Id, CallingType.SipUser, startDateTime, endDateTime, callingWay)
     End Function
 
     Private Function GetCdrReportCore(ByVal startTime As DateTime, ByVal stopTime As DateTime) As CdrUserReportData
         Dim userCdrs As UserCallDetails = New UserCallDetails
-        Dim data As CdrUserReportData = userCdrs.GetUserCdrReport(Id, 0, startTime, stopTime)
+        Dim data As CdrUserReportData = userCdrs.GetUserCdrReport(Id, CallingType.SipUser, startTime, stopTime)
         ' Nothing from the store passes through unchanged; only real data gets the name and time
         ' range.
         If Not (data Is Nothing) Then
@@ -482,7 +478,7 @@ Public Class SipUser
         Dim StartDateTime As DateTime = New DateTime(year, month, day, 0, 0, 0)
         Dim EndDateTime As DateTime = StartDateTime.AddDays(1)
 
-        Return GetCdrCore(StartDateTime, EndDateTime, 0)
+        Return GetCdrCore(StartDateTime, EndDateTime, CallingWay.Caller)
     End Function
 
     ''' <summary>
@@ -513,7 +509,7 @@ Public Class SipUser
         Dim StartDateTime As DateTime = New DateTime(year, month, 1, 0, 0, 0)
         Dim EndDateTime As DateTime = StartDateTime.AddMonths(1)
 
-        Return GetCdrCore(StartDateTime, EndDateTime, 0)
+        Return GetCdrCore(StartDateTime, EndDateTime, CallingWay.Caller)
     End Function
 
 

@@ -61,9 +61,9 @@ Public Class SipUserGroup
     ''' An unknown name gives Nothing.
     ''' </summary>
     Public Shared Function GetUserGroup(ByVal groupName As String) As SipUserGroup
-        Dim userguroupdata As SipUserGroupData = _userGroupSystem.GetUserGroup(groupName)
-        If userguroupdata Is Nothing Then Return Nothing
-        Return New SipUserGroup(userguroupdata)
+        Dim userGroupData As SipUserGroupData = _userGroupSystem.GetUserGroup(groupName)
+        If userGroupData Is Nothing Then Return Nothing
+        Return New SipUserGroup(userGroupData)
     End Function
 
     ''' <summary>
@@ -74,13 +74,13 @@ Public Class SipUserGroup
     End Function
 
     Public Shared Function GetUserGroup(ByVal groupId As Identify) As SipUserGroup
-        Dim userguroupdata As SipUserGroupData = _userGroupSystem.GetUserGroup(groupId)
-        Return New SipUserGroup(userguroupdata)
+        Dim userGroupData As SipUserGroupData = _userGroupSystem.GetUserGroup(groupId)
+        Return New SipUserGroup(userGroupData)
     End Function
 
     Public Shared Function Create(ByVal groupName As String, ByVal description As String) As SipUserGroup
-        Dim userguroupdata As SipUserGroupData = _userGroupSystem.Create(groupName, description)
-        Return New SipUserGroup(userguroupdata)
+        Dim userGroupData As SipUserGroupData = _userGroupSystem.Create(groupName, description)
+        Return New SipUserGroup(userGroupData)
     End Function
 
     Public Shared Sub Remove(ByVal sipUserGroup As SipUserGroup)

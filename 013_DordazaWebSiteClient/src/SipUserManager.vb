@@ -7,39 +7,39 @@ Public Class SipUserManager
     ''' get an object filled only up to the failing field, and never get an error.
     ''' </summary>
     Private Shared Function BuildSipUserData(ByVal account As SipUser) As SipUserData
-        Dim sud As SipUserData = Nothing
+        Dim userData As SipUserData = Nothing
         Try
-            sud = New SipUserData()
-            sud.UserId = CStr(account.Id.Id)
+            userData = New SipUserData()
+            userData.UserId = CStr(account.Id.Id)
 
-            sud.UserName = account.UserName
-            sud.AddressOfRecord = account.AddressOfRecord
-            sud.Password = account.Password
+            userData.UserName = account.UserName
+            userData.AddressOfRecord = account.AddressOfRecord
+            userData.Password = account.Password
             ' Only SipUserStatus.Valid maps to True; every other status becomes False.
             If account.Status = SipUserStatus.Valid Then
-                sud.Status = True
-            Else : sud.Status = False
+                userData.Status = True
+            Else : userData.Status = False
             End If
 
 
             ' AccountPolicy, Authorization and PstnRateGroup are dereferenced here, so an
             ' account lacking one ends in the catch below with later fields unset.
-            sud.AccountPolicyId = account.AccountPolicy.Id
-            sud.CanInDomainSip = account.Authorization.CanInDomainSip
-            sud.CanInternationalPSTN = account.Authorization.CanInternationalPSTN
-            sud.CanLocalPSTN = account.Authorization.CanLocalPSTN
-            sud.BankAccountId = account.BankAccountId
-            sud.Balance = account.Balance
-            sud.NoAnserForwardUri = account.NoAnserForwardUri
-            sud.OnBusyForwardUri = account.OnBusyForwardUri
-            sud.TermlessForwardUri = account.TermlessForwardUri
-            sud.UserAccountPolicyName = account.AccountPolicy.Name
-            sud.PstnRateGroupId = account.PstnRateGroup.Id
+            userData.AccountPolicyId = account.AccountPolicy.Id
+            userData.CanInDomainSip = account.Authorization.CanInDomainSip
+            userData.CanInternationalPSTN = account.Authorization.CanInternationalPSTN
+            userData.CanLocalPSTN = account.Authorization.CanLocalPSTN
+            userData.BankAccountId = account.BankAccountId
+            userData.Balance = account.Balance
+            userData.NoAnserForwardUri = account.NoAnserForwardUri
+            userData.OnBusyForwardUri = account.OnBusyForwardUri
+            userData.TermlessForwardUri = account.TermlessForwardUri
+            userData.UserAccountPolicyName = account.AccountPolicy.Name
+            userData.PstnRateGroupId = account.PstnRateGroup.Id
         Catch ex As Exception
             Log.LogError("BuildSipUserData时报错:", ex)
         End Try
 
-        Return sud
+        Return userData
     End Function
     Public Shared Function GetUserById(ByVal Id As String) As SipUserData
 
@@ -58,9 +58,9 @@ Public Class SipUserManager
 
     Public Shared Function GetUsers() As List(Of SipUserData)
 
-        Dim us As IList(Of SipUser) = SipUser.GetUsers()
+        Dim accounts As IList(Of SipUser) = SipUser.GetUsers()
         Dim userList As New List(Of SipUserData)
-        For Each account As SipUser In us
+        For Each account As SipUser In accounts
             userList.Add(BuildSipUserData(account))
         Next
         Return userList

@@ -83,7 +83,7 @@ Public Class UserCallDetails
     ''' <summary>
     ''' No user or group is passed, so the cut-off applies to all call records.
     ''' </summary>
-    Public Sub DelteteCDR(ByVal beforeDate As Date)
+    Public Sub DeleteCDR(ByVal beforeDate As Date)
 
         _worker.DeleteCDR(beforeDate)
 

@@ -11,9 +11,9 @@ Public Class Users
 
 
     Public Function AddUser(ByVal user As SipUser) As SipUser
-        Dim provideInfo As IWorkerProcessControl = WorkerProcessFactory.GetInstance()
-        Dim gd As GenericData = provideInfo.GetGenericData()
-        user.AddressOfRecord = user.UserName & "@" & gd.domain
+        Dim processControl As IWorkerProcessControl = WorkerProcessFactory.GetInstance()
+        Dim genericData As GenericData = processControl.GetGenericData()
+        user.AddressOfRecord = user.UserName & "@" & genericData.domain
 
         ' Returns a new wrapper around the user that the worker returns, not the object passed
         ' in.

@@ -99,6 +99,6 @@ Public Class Cdr
     End Function
     Public Sub DeleteCDR(ByVal beforeDate As DateTime)
         Dim callDetailClient As New Dordaza.WebSite.Client.UserCallDetails
-        callDetailClient.DelteteCDR(beforeDate)
+        callDetailClient.DeleteCDR(beforeDate)
     End Sub
 End Class
