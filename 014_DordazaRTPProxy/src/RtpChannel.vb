@@ -13,9 +13,9 @@ Public Class RtpChannel
     Private _remoteIpEndPoint As Net.IPEndPoint
     Private _IsCanTransmit As Boolean = False
     Private WithEvents m_MediaSource As IMediaFilter
-    Private _recordFiles As FileStream
-    Private _recordeFileName As String = Nothing
-    Private _IsRecorde As Boolean = False
+    Private _recordFile As FileStream
+    Private _storeId As String = Nothing
+    Private _isRecord As Boolean = False
     Private _writer As BinaryWriter
     Private _timestampCounter As TimestampCounter
     Private _lastReceiveDataDate As Date = Date.Now
@@ -29,22 +29,22 @@ Public Class RtpChannel
     End Property
     Public Property IsRecord() As Boolean
         Get
-            Return _IsRecorde
+            Return _isRecord
         End Get
         Set(ByVal value As Boolean)
-            _IsRecorde = value
+            _isRecord = value
         End Set
     End Property
     Public Property StoreId() As String
         Get
-            Return _recordeFileName
+            Return _storeId
         End Get
         Set(ByVal value As String)
-            _recordeFileName = value
-            If _IsRecorde Then
-                Dim recordFile As String = "Store\" & _recordeFileName & ".vvn"
-                _recordFiles = New FileStream(recordFile, FileMode.CreateNew, FileAccess.Write)
-                _writer = New BinaryWriter(_recordFiles)
+            _storeId = value
+            If _isRecord Then
+                Dim recordPath As String = "Store\" & _storeId & ".vvn"
+                _recordFile = New FileStream(recordPath, FileMode.CreateNew, FileAccess.Write)
+                _writer = New BinaryWriter(_recordFile)
             End If
         End Set
     End Property
@@ -108,13 +108,13 @@ Public Class RtpChannel
     End Property
     Public Sub StopListening()
         Try
-            If _IsRecorde Then
+            If _isRecord Then
                 If Not _writer Is Nothing Then
                     _writer.Flush()
                     _writer.Close()
                 End If
-                _recordFiles.Close()
-                _IsRecorde = False
+                _recordFile.Close()
+                _isRecord = False
             End If
         Catch ex As Exception
             Log.LogError(ex)
@@ -124,7 +124,7 @@ Public Class RtpChannel
     End Sub
 
     Private Sub ReceiveCallback(ByVal ar As IAsyncResult)
-        Dim _exitCount As Integer
+        Dim failureCount As Integer
         Dim receiveBuf As Byte() = Nothing
         Dim ep As Net.IPEndPoint = Nothing
         Dim channel As RtpChannel
@@ -135,7 +135,7 @@ Public Class RtpChannel
                 _lastReceiveDataDate = Now
             End SyncLock
         Catch sockerr As SocketException
-            If sockerr.ErrorCode <> 10054 Then
+            If sockerr.ErrorCode <> SocketError.ConnectionReset Then
                 Log.LogError(sockerr)
             End If
         Catch ex As Exception
@@ -155,7 +155,7 @@ Public Class RtpChannel
                         End If
                     End If
                 Catch sockerr As SocketException
-                    If sockerr.ErrorCode <> 10054 Then
+                    If sockerr.ErrorCode <> SocketError.ConnectionReset Then
                         Log.LogError(sockerr)
                     End If
                 Catch ex As Exception
@@ -165,17 +165,17 @@ Public Class RtpChannel
         End If
 Re:
         ' A disposed channel has closed its socket, so its receive is not started again.
-        If _exitCount < 10 AndAlso Not channel.disposedValue Then
+        If failureCount < 10 AndAlso Not channel.disposedValue Then
             Try
                 channel.m_udpRtpListener.BeginReceive(m_receiveCallBack, channel)
             Catch exerr As SocketException
-                _exitCount += 1
-                If exerr.ErrorCode <> 10054 Then '' 10054: 连接已断开
+                failureCount += 1
+                If exerr.ErrorCode <> SocketError.ConnectionReset Then '' 连接已断开
                     Log.LogError(exerr)
                 End If
                 GoTo Re
             Catch ex As Exception
-                _exitCount += 1
+                failureCount += 1
                 Log.LogError(ex)
                 GoTo Re
             End Try
@@ -207,7 +207,7 @@ Re:
 
 
         Catch socketex As SocketException
-            If socketex.ErrorCode <> 10054 Then
+            If socketex.ErrorCode <> SocketError.ConnectionReset Then
                 Log.LogError(socketex)
             End If
 
@@ -227,10 +227,10 @@ Re:
         Me.disposedValue = True
     End Sub
     Private Sub process_Recorder(ByVal buf As Byte(), ByVal count As Integer)
-        If _IsRecorde Then
+        If _isRecord Then
             Try
 
-                Dim timestamp As UInt32 = _timestampCounter.GetTimespinTotalSeconds()
+                Dim timestamp As UInt32 = _timestampCounter.GetElapsedMilliseconds()
                 _writer.Write(timestamp)
                 _writer.Write(count)
                 _writer.Write(buf, 0, count)

@@ -41,7 +41,7 @@ Public Class RtpChannelManager
 #End Region
 
     Private _lock As New Object
-    Private _queue As Queue(Of Dordaza.RTP.Proxy.RtpChannelPackage)
+    Private _queue As Queue(Of RtpChannelPackage)
 
     Private Sub New()
 
@@ -49,7 +49,7 @@ Public Class RtpChannelManager
 
 
     Public Sub RecycleChannel( _
-            ByVal package As Dordaza.RTP.Proxy.RtpChannelPackage)
+            ByVal package As RtpChannelPackage)
         SyncLock (_lock)
             Try
                 package.Init()
@@ -95,16 +95,14 @@ Public Class RtpChannelManager
     End Function
 
     Private Function CreateRtpChannelPackage() As RtpChannelPackage
-        Dim info As New Dordaza.RTP.Proxy.RtpChannelPackage
+        Dim package As New RtpChannelPackage
         ' RTP takes the port and RTCP the next one. For example, port 20000 gives RTP 20000
         ' and RTCP 20001, and LocalEndPoint carries 20000.
         Dim port As Integer = PortManager.GetPort()
-        Dim RTPChannel As New Dordaza.RTP.Proxy.RtpChannel(RtpRuntime.PublicIP, port)
-        Dim RTCPChannel As New Dordaza.RTP.Proxy.RtpChannel(RtpRuntime.PublicIP, port + 1)
-        info.RtpChannel = RTPChannel
-        info.Rtcpchannel = RTCPChannel
-        info.LocalEndPoint = New IPEndPoint(RtpRuntime.PublicIP, port)
-        Return info
+        package.RtpChannel = New RtpChannel(RtpRuntime.PublicIP, port)
+        package.RtcpChannel = New RtpChannel(RtpRuntime.PublicIP, port + 1)
+        package.LocalEndPoint = New IPEndPoint(RtpRuntime.PublicIP, port)
+        Return package
     End Function
 
     ''' <summary>
@@ -115,12 +113,12 @@ Public Class RtpChannelManager
     Public Sub InitializeInternal(ByVal portPoolNum As Integer)
         PortManager.Init()
 
-        _queue = New Queue(Of Dordaza.RTP.Proxy.RtpChannelPackage)
+        _queue = New Queue(Of RtpChannelPackage)
         For index As Integer = 0 To portPoolNum - 1
             Dim package As RtpChannelPackage = CreateRtpChannelPackage()
             SyncLock _lock
                 Try
-                    package.Rtcpchannel.Init()
+                    package.RtcpChannel.Init()
                     package.RtpChannel.Init()
                     _queue.Enqueue(package)
                 Catch ex As Exception
@@ -140,12 +138,12 @@ Public Class RtpChannelManager
     ''' </summary>
     Public Sub ReleaseInternal()
         SyncLock _lock
-            Dim array As New List(Of Dordaza.RTP.Proxy.RtpChannelPackage)(_queue.ToArray)
-            For Each item As Dordaza.RTP.Proxy.RtpChannelPackage In array
+            Dim array As New List(Of RtpChannelPackage)(_queue.ToArray)
+            For Each item As RtpChannelPackage In array
                 item.RtpChannel.StopListening()
-                item.Rtcpchannel.StopListening()
+                item.RtcpChannel.StopListening()
                 item.RtpChannel.Dispose()
-                item.Rtcpchannel.Dispose()
+                item.RtcpChannel.Dispose()
             Next
             _queue.Clear()
         End SyncLock

@@ -74,7 +74,7 @@ Public Class RtpProxyServer
             Return RtpRuntime.PublicIP
         End Get
         Set(ByVal value As System.Net.IPAddress)
-            Dordaza.RTP.Proxy.RtpRuntime.PublicIP = value
+            RtpRuntime.PublicIP = value
         End Set
     End Property
 

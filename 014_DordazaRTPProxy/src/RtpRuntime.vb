@@ -12,12 +12,12 @@ Public Class RtpRuntime
     Private Shared _minPort As Integer
 
     Shared Sub New()
-        Dim IsUseDefaultSipProxyPublicIP As Boolean = False
+        Dim useDefaultSipProxyPublicIP As Boolean = False
         Try
             Dim config As String = ConfigurationManager.AppSettings("RtpProxyUseDefaultSipProxyPublicIP")
             Log.Information("RtpProxyUseDefaultSipProxyPublicIP=" & config)
-            IsUseDefaultSipProxyPublicIP = Boolean.Parse(config)
-            Log.Information("IsUseDefaultSipProxyPublicIP=" & IsUseDefaultSipProxyPublicIP)
+            useDefaultSipProxyPublicIP = Boolean.Parse(config)
+            Log.Information("IsUseDefaultSipProxyPublicIP=" & useDefaultSipProxyPublicIP)
 
 
         Catch ex As Exception
@@ -33,9 +33,9 @@ Public Class RtpRuntime
         _publicIp = IPAddress.Parse(publicIp)
 
         ' CType throws on a non-numeric setting.
-        _MaxPort = CType(ConfigurationManager.AppSettings("RtpProxyMaxPort"), Integer)
+        _maxPort = CType(ConfigurationManager.AppSettings("RtpProxyMaxPort"), Integer)
         _minPort = CType(ConfigurationManager.AppSettings("RtpProxyMinPort"), Integer)
-        Log.Information("_maxPort=" & _MaxPort)
+        Log.Information("_maxPort=" & _maxPort)
         Log.Information("_minPort=" & _minPort)
     End Sub
 
@@ -51,7 +51,7 @@ Public Class RtpRuntime
 
     Public Shared ReadOnly Property MaxPort() As Integer
         Get
-            Return _MaxPort
+            Return _maxPort
         End Get
     End Property
 

@@ -21,8 +21,8 @@ End Enum
 Public Class RtpSession
     Implements IDisposable
 
-    Dim _Caller As ClientWapper
-    Dim _Called As ClientWapper
+    Dim _Caller As ClientWrapper
+    Dim _Called As ClientWrapper
 
     Dim _CallerAgents() As ClientAgent
     Dim _CalledAgents() As ClientAgent
@@ -58,20 +58,15 @@ Public Class RtpSession
                 If _State = SessionState.Confirmed Then
                     Try
                         Dim currentTime As DateTime = Now
-                        Dim flags(_CallerAgents.Length - 1) As Boolean
                         Dim index As Integer = 0
                         For index = 0 To _CallerAgents.Length - 1
-                            flags(index) = False
                             ' CType rounds the seconds rather than truncating. With timeout
                             ' 30, 30.6 s idle counts as 31 and passes, but caller 45 s with
                             ' called 10 s does not.
-                            Dim callerAgent As Integer = CType(currentTime.Subtract(Me._CallerAgents(index).LastReceiveDataDate).TotalSeconds, Integer)
-                            Dim calledAgent As Integer = CType(currentTime.Subtract(Me._CalledAgents(index).LastReceiveDataDate).TotalSeconds, Integer)
+                            Dim callerIdle As Integer = CType(currentTime.Subtract(Me._CallerAgents(index).LastReceiveDataDate).TotalSeconds, Integer)
+                            Dim calledIdle As Integer = CType(currentTime.Subtract(Me._CalledAgents(index).LastReceiveDataDate).TotalSeconds, Integer)
 
-                            If callerAgent > timeOutNumber And calledAgent > timeOutNumber Then
-
-                                flags(index) = True
-                            Else
+                            If Not (callerIdle > timeOutNumber And calledIdle > timeOutNumber) Then
                                 Return False
                             End If
                         Next
@@ -141,16 +136,16 @@ Public Class RtpSession
     ''' store id goes on the caller's first agent.
     ''' </summary>
     Private Sub updateCaller()
-        udpateClientStoreId(Me._CallerAgents, Me._Caller)
-        udpateClient(_CalledAgents, _Caller)
+        updateClientStoreId(Me._CallerAgents, Me._Caller)
+        updateClient(_CalledAgents, _Caller)
     End Sub
 
     Private Sub updateCalled()
-        udpateClientStoreId(Me._CalledAgents, Me._Called)
-        udpateClient(_CallerAgents, _Called)
+        updateClientStoreId(Me._CalledAgents, Me._Called)
+        updateClient(_CallerAgents, _Called)
     End Sub
 
-    Private Sub udpateClient(ByVal clientAgents() As ClientAgent, ByVal client As ClientWapper)
+    Private Sub updateClient(ByVal clientAgents() As ClientAgent, ByVal client As ClientWrapper)
         Dim index As Integer = 0
         For index = 0 To client.Media.Length - 1
             clientAgents(index).Media = client.Media(index)
@@ -160,7 +155,7 @@ Public Class RtpSession
     ''' <summary>
     ''' Only the first agent gets the store id, and only when IsRecord is set.
     ''' </summary>
-    Private Sub udpateClientStoreId(ByVal clientAgents() As ClientAgent, ByVal client As ClientWapper)
+    Private Sub updateClientStoreId(ByVal clientAgents() As ClientAgent, ByVal client As ClientWrapper)
         If (client.UAClient.IsRecord) Then
             clientAgents(0).UpdateStoreId(client.UAClient.StoreId)
         End If
@@ -176,7 +171,7 @@ Public Class RtpSession
         SyncLock Me._lock
             If _CallerTags = client.Tags Then
                 If Not Me._IsUpdateCaller Then
-                    Me._Caller = New ClientWapper(client)
+                    Me._Caller = New ClientWrapper(client)
                     updateCaller()
                     Log.Information("RtpSession更新主叫")
                     Me._IsUpdateCaller = True
@@ -196,7 +191,7 @@ Public Class RtpSession
                 agentIpEndPoints = Me.GetAgentIpEndPoints(Me._CallerAgents)
             Else
                 If Not Me._IsUpdateCalled Then
-                    Me._Called = New ClientWapper(client)
+                    Me._Called = New ClientWrapper(client)
                     updateCalled()
                     Log.Information("RtpSession更新被叫")
                     Me._IsUpdateCalled = True
@@ -233,7 +228,7 @@ Public Class RtpSession
         End Try
     End Sub
 
-    Private Function GetAgentIpEndPoints(ByVal agents() As ClientAgent)
+    Private Function GetAgentIpEndPoints(ByVal agents() As ClientAgent) As IPEndPoint()
         Dim ci As Integer = 0
         Dim eps(agents.Length - 1) As IPEndPoint
         For ci = 0 To agents.Length - 1

@@ -24,15 +24,14 @@ Public Class SessionManager
     ''' </summary>
     Public Function UpdateSession(ByVal sessionId As String, ByVal client As UAClient) As IPEndPoint()
         Dim session As RtpSession = Nothing
-        Dim id As String = sessionId
 
         SyncLock (Me._lock)
-            If _sessionDictionary.ContainsKey(id) Then
-                session = _sessionDictionary(id)
+            If _sessionDictionary.ContainsKey(sessionId) Then
+                session = _sessionDictionary(sessionId)
             Else
 
                 session = New RtpSession(sessionId, client, Me)
-                Me._sessionDictionary.Add(id, session)
+                Me._sessionDictionary.Add(sessionId, session)
 
             End If
         End SyncLock
@@ -47,13 +46,12 @@ Public Class SessionManager
     ''' </summary>
     Public Sub ReleaseSession(ByVal sessionId As String)
         Dim needDispose As Boolean = False
-        Dim id As String = sessionId
         Dim session As RtpSession = Nothing
         SyncLock (Me._lock)
-            If (Me._sessionDictionary.ContainsKey(id)) Then
+            If (Me._sessionDictionary.ContainsKey(sessionId)) Then
                 Log.Information("释放ReleaseSession=" & sessionId)
-                session = Me._sessionDictionary(id)
-                Me._sessionDictionary.Remove(id)
+                session = Me._sessionDictionary(sessionId)
+                Me._sessionDictionary.Remove(sessionId)
                 needDispose = True
 
             End If
@@ -67,18 +65,17 @@ Public Class SessionManager
     ''' The session stays registered and only its agents are reset. An unknown id is ignored.
     ''' </summary>
     Public Sub ReInviteSession(ByVal sessionId As String)
-        Dim needDispose As Boolean = False
-        Dim id As String = sessionId
+        Dim found As Boolean = False
         Dim session As RtpSession = Nothing
         SyncLock (Me._lock)
-            If (Me._sessionDictionary.ContainsKey(id)) Then
+            If (Me._sessionDictionary.ContainsKey(sessionId)) Then
                 Log.Information("释放ReleaseSession=" & sessionId)
-                session = Me._sessionDictionary(id)
-                needDispose = True
+                session = Me._sessionDictionary(sessionId)
+                found = True
 
             End If
         End SyncLock
-        If (needDispose) Then
+        If (found) Then
             session.ReInit()
         End If
     End Sub

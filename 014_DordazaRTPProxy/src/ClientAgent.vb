@@ -2,15 +2,15 @@ Imports Dordaza.RTP.Common
 Imports System.Net.Sockets
 Imports System.Timers
 Imports Dordaza.Sip.SystemFrameworks
-Public Class ClientWapper
+Public Class ClientWrapper
     Dim _client As UAClient
-    Dim _mediaWappers As MediaWapper()
+    Dim _mediaWrappers As MediaWrapper()
     Public Sub New(ByVal client As UAClient)
         _client = client
-        ReDim _mediaWappers(_client.Media.Length - 1)
+        ReDim _mediaWrappers(_client.Media.Length - 1)
         Dim i As Integer = 0
         For i = 0 To _client.Media.Length - 1
-            _mediaWappers(i) = New MediaWapper(_client.Media(i))
+            _mediaWrappers(i) = New MediaWrapper(_client.Media(i))
         Next
     End Sub
     Public ReadOnly Property Tags() As String
@@ -18,9 +18,9 @@ Public Class ClientWapper
             Return _client.Tags
         End Get
     End Property
-    Public ReadOnly Property Media() As MediaWapper()
+    Public ReadOnly Property Media() As MediaWrapper()
         Get
-            Return _mediaWappers
+            Return _mediaWrappers
         End Get
     End Property
     Public ReadOnly Property UAClient() As UAClient
@@ -36,7 +36,7 @@ Public Class ClientAgent
     Private m_IsListening As Boolean = False
     Private m_port As Integer
     Private m_remoteClientAgent As ClientAgent
-    Private m_Media As MediaWapper
+    Private m_Media As MediaWrapper
     Private _package As RtpChannelPackage
     Public ReadOnly Property LastReceiveDataDate() As DateTime
         Get
@@ -67,11 +67,11 @@ Public Class ClientAgent
         End Set
     End Property
 
-    Public WriteOnly Property Media() As MediaWapper
-        Set(ByVal value As MediaWapper)
+    Public WriteOnly Property Media() As MediaWrapper
+        Set(ByVal value As MediaWrapper)
             m_Media = value
-            m_RtpListener.MediaSource = value._rtpMediaWapper
-            m_RtcpListener.MediaSource = value._rtcpMediaWapper
+            m_RtpListener.MediaSource = value._rtpMediaWrapper
+            m_RtcpListener.MediaSource = value._rtcpMediaWrapper
         End Set
     End Property
 
@@ -83,14 +83,13 @@ Public Class ClientAgent
             _package = RtpChannelManager.GetRtpPackage()
 
             m_RtpListener = _package.RtpChannel
-            m_RtcpListener = _package.Rtcpchannel
+            m_RtcpListener = _package.RtcpChannel
             m_RtpListener.Start()
             m_RtcpListener.Start()
             m_ep = _package.LocalEndPoint
             Log.Information("Start" & m_ep.ToString)
         Catch ex As Exception
             Log.LogError(ex)
-        Finally
         End Try
 
     End Sub
@@ -99,7 +98,7 @@ Public Class ClientAgent
             m_IsListening = True
             _package.Init()
             m_RtpListener = _package.RtpChannel
-            m_RtcpListener = _package.Rtcpchannel
+            m_RtcpListener = _package.RtcpChannel
             Me.RemoteClientAgent = m_remoteClientAgent
             If Not m_Media Is Nothing Then Me.Media = m_Media
             m_RtpListener.Start()
@@ -108,7 +107,6 @@ Public Class ClientAgent
             Log.Information("Start" & m_ep.ToString)
         Catch ex As Exception
             Log.LogError(ex)
-        Finally
         End Try
     End Sub
     Public ReadOnly Property IpEndPoint() As Net.IPEndPoint
@@ -149,24 +147,24 @@ Public Class ClientAgent
     End Sub
 
 End Class
-Public Class MediaWapper
+Public Class MediaWrapper
     Dim _media As MediaData
-    Friend _rtpMediaWapper As MediaFilter
-    Friend _rtcpMediaWapper As MediaFilter
-    Public Sub New(ByVal media As common.MediaData)
+    Friend _rtpMediaWrapper As MediaFilter
+    Friend _rtcpMediaWrapper As MediaFilter
+    Public Sub New(ByVal media As MediaData)
         _media = media
-        _rtpMediaWapper = New MediaFilter(New System.Net.IPEndPoint(Net.IPAddress.Parse(media.PublicIP), media.Port))
-        _rtcpMediaWapper = New MediaFilter(New System.Net.IPEndPoint(Net.IPAddress.Parse(media.PublicIP), media.Port + 1))
+        _rtpMediaWrapper = New MediaFilter(New System.Net.IPEndPoint(Net.IPAddress.Parse(media.PublicIP), media.Port))
+        _rtcpMediaWrapper = New MediaFilter(New System.Net.IPEndPoint(Net.IPAddress.Parse(media.PublicIP), media.Port + 1))
     End Sub
 #Region "属性"
-    Public ReadOnly Property RtpMediaWapper() As IMediaFilter
+    Public ReadOnly Property RtpMediaWrapper() As IMediaFilter
         Get
-            Return _rtpMediaWapper
+            Return _rtpMediaWrapper
         End Get
     End Property
-    Public ReadOnly Property RtcpMediaWapper() As IMediaFilter
+    Public ReadOnly Property RtcpMediaWrapper() As IMediaFilter
         Get
-            Return _rtcpMediaWapper
+            Return _rtcpMediaWrapper
         End Get
     End Property
 #End Region
