@@ -34,8 +34,8 @@ Public Class RouteTableTests
         Dim item As New NetInterface()
         For Each address As String In addresses
             Dim entry As New IPAddressEntry()
-            entry.IPAdddress = address
-            entry.subMask = "255.255.255.0"
+            entry.IPAddress = address
+            entry.SubMask = "255.255.255.0"
             item.IPAddress.Add(entry)
         Next
         Return item

@@ -19,9 +19,9 @@ Friend Class IPHelper
             For Each address As UnicastIPAddressInformation In props.UnicastAddresses
                 If address.Address.AddressFamily <> AddressFamily.InterNetwork Then Continue For
                 Dim entry As New IPAddressEntry()
-                entry.IPAdddress = address.Address.ToString()
-                entry.subMask = address.IPv4Mask.ToString()
-                entry.DefautlGateway = gateway
+                entry.IPAddress = address.Address.ToString()
+                entry.SubMask = address.IPv4Mask.ToString()
+                entry.DefaultGateway = gateway
                 item.IPAddress.Add(entry)
             Next
             ret(item.InterfaceIndex) = item

@@ -2,12 +2,12 @@
 ''' Holds the IPv4 addresses of one adapter; the manager finds it by InterfaceIndex.
 ''' </summary>
 Class NetInterface
-    Private _iPAddresslist As IList(Of IPAddressEntry) = New List(Of IPAddressEntry)()
+    Private _ipAddressList As IList(Of IPAddressEntry) = New List(Of IPAddressEntry)()
     Public InterfaceIndex As Long
 
     Public ReadOnly Property IPAddress() As IList(Of IPAddressEntry)
         Get
-            Return _iPAddresslist
+            Return _ipAddressList
         End Get
     End Property
 
@@ -27,14 +27,14 @@ Class NetInterface
             Case Is > 1
                 '先地址是否在列表中
                 For Each entry As IPAddressEntry In ipList
-                    If entry.IPAdddress = nextHop Then
-                        selectIp = entry.IPAdddress
+                    If entry.IPAddress = nextHop Then
+                        selectIp = entry.IPAddress
                     End If
                 Next
                 If selectIp Is Nothing Then
                     Dim nextHopIP As System.Net.IPAddress = System.Net.IPAddress.Parse(nextHop)
 
-                    selectIp = SelectSamNet(nextHopIP, ipList)
+                    selectIp = SelectSameNet(nextHopIP, ipList)
                 End If
                 If selectIp Is Nothing Then
                 Else
@@ -42,7 +42,7 @@ Class NetInterface
                 End If
                 Exit Select
             Case 1
-                selectIp = ipList(0).IPAdddress
+                selectIp = ipList(0).IPAddress
                 ret = System.Net.IPAddress.Parse(selectIp)
                 Exit Select
             Case Else
@@ -56,15 +56,15 @@ Class NetInterface
         Return ret
     End Function
 
-    Private Function SelectSamNet(nextTop As System.Net.IPAddress, list As IList(Of IPAddressEntry)) As String
+    Private Function SelectSameNet(nextHop As System.Net.IPAddress, list As IList(Of IPAddressEntry)) As String
         Dim ret As String = Nothing
 
         For Each entry As IPAddressEntry In list
 
             ' List order decides between overlapping subnets. Parse throws if an entry's mask
             ' or address is not a valid address.
-            If InSameSubNet(System.Net.IPAddress.Parse(entry.subMask), System.Net.IPAddress.Parse(entry.IPAdddress), nextTop) Then
-                ret = entry.IPAdddress
+            If InSameSubNet(System.Net.IPAddress.Parse(entry.SubMask), System.Net.IPAddress.Parse(entry.IPAddress), nextHop) Then
+                ret = entry.IPAddress
                 Exit For
             End If
         Next
@@ -84,8 +84,8 @@ Class NetInterface
 End Class
 
 Public Class IPAddressEntry
-    Public IPAdddress As String
-    Public subMask As String
-    Public DefautlGateway As String
+    Public IPAddress As String
+    Public SubMask As String
+    Public DefaultGateway As String
 
 End Class

@@ -9,7 +9,7 @@ Public Class RouteItem
     ''' <summary>
     ''' Used to detect a loopback choice in GetInterface.
     ''' </summary>
-    Private Shared LookUPIpAddress As IPAddress = IPAddress.Parse("127.0.0.1")
+    Private Shared LoopbackIpAddress As IPAddress = IPAddress.Parse("127.0.0.1")
 
     Public Sub New(destination As String, mask As String, [interface] As String)
         Me.New(IPAddress.Parse(destination), IPAddress.Parse(mask), IPAddress.Parse([interface]))
@@ -55,19 +55,19 @@ Public Class RouteItem
     ''' Nothing after the parameterless constructor.
     ''' </summary>
     Public Function GetInterface(remoteIP As IPAddress) As IPAddress
-        Dim netInterface__1 As NetInterface = GetInterfaceByIndex(_InterfaceIndex)
+        Dim adapter As NetInterface = GetInterfaceByIndex(_InterfaceIndex)
         Dim ip As String = Nothing
-        If netInterface__1 Is Nothing Then
+        If adapter Is Nothing Then
             If _InterfaceIndex = 1 Then
                 ip = "127.0.0.1"
                 _Interface = IPAddress.Parse(ip)
             End If
         Else
-            _Interface = netInterface__1.GetLocalIPAddress(Me.NextHop)
+            _Interface = adapter.GetLocalIPAddress(Me.NextHop)
         End If
         ' A loopback result is replaced by remoteIP, so a route to this machine answers with
         ' the address asked about.
-        If LookUPIpAddress.Equals(_Interface) Then
+        If LoopbackIpAddress.Equals(_Interface) Then
             _Interface = remoteIP
         End If
 
@@ -90,29 +90,29 @@ Public Class RouteItem
     Private Function Match(ipaddress As IPAddress, mask As IPAddress) As Boolean
         Dim ipBytes As Byte()
         Dim maskBytes As Byte()
-        Dim match__1 As Boolean = False
+        Dim matched As Boolean = False
         ipBytes = ipaddress.GetAddressBytes()
         maskBytes = mask.GetAddressBytes()
-        Dim ipResuble As Byte() = New Byte(3) {}
-        Dim destnationip As Byte()
+        Dim maskedIp As Byte() = New Byte(3) {}
+        Dim destinationBytes As Byte()
         Dim j As Integer = 0
         If ipBytes.Length = 4 And maskBytes.Length = 4 Then
-            ipResuble(0) = ipBytes(0) And maskBytes(0)
-            ipResuble(1) = ipBytes(1) And maskBytes(1)
-            ipResuble(2) = ipBytes(2) And maskBytes(2)
-            ipResuble(3) = ipBytes(3) And maskBytes(3)
+            maskedIp(0) = ipBytes(0) And maskBytes(0)
+            maskedIp(1) = ipBytes(1) And maskBytes(1)
+            maskedIp(2) = ipBytes(2) And maskBytes(2)
+            maskedIp(3) = ipBytes(3) And maskBytes(3)
 
             ' Destination must be set and hold 4 bytes, because all four are read.
-            destnationip = Destination.GetAddressBytes()
-            match__1 = True
+            destinationBytes = Destination.GetAddressBytes()
+            matched = True
             For j = 0 To 3
-                If destnationip(j) <> ipResuble(j) Then
-                    match__1 = False
+                If destinationBytes(j) <> maskedIp(j) Then
+                    matched = False
                     Exit For
                 End If
             Next
         End If
-        Return match__1
+        Return matched
     End Function
 
     Private Function GetInterfaceByIndex(InterfaceIndex As Long) As NetInterface

@@ -50,17 +50,12 @@ Public Class RouteTable
     End Function
 
     Private Shared Function GetBestLocalIPAddress(remoteIP As System.Net.IPAddress) As IPAddress
-        Dim ret As System.Net.IPAddress = Nothing
-
-        Dim bestRouteItme As RouteItem = GetBestRouteItem(remoteIP)
-        If bestRouteItme Is Nothing Then
+        Dim bestRouteItem As RouteItem = GetBestRouteItem(remoteIP)
+        If bestRouteItem Is Nothing Then
             Return Nothing
         End If
 
-        ret = bestRouteItme.GetInterface(remoteIP)
-
-
-        Return ret
+        Return bestRouteItem.GetInterface(remoteIP)
     End Function
 
     ''' <summary>
@@ -68,20 +63,17 @@ Public Class RouteTable
     ''' FormatException if it is not an address.
     ''' </summary>
     Public Shared Function GetBestLocalIPAddressEx(remoteIP As System.Net.IPAddress) As IPAddress
-        Dim ret As System.Net.IPAddress = Nothing
-
-        Dim bestRouteItme As RouteItem = GetBestRouteItem(remoteIP)
-        If bestRouteItme Is Nothing Then
+        Dim bestRouteItem As RouteItem = GetBestRouteItem(remoteIP)
+        If bestRouteItem Is Nothing Then
             Return Nothing
         End If
 
-        Dim localIP As System.Net.IPAddress = bestRouteItme.GetInterface(remoteIP)
-        Dim nextHopIPAddress As IPAddress = System.Net.IPAddress.Parse(bestRouteItme.NextHop)
+        Dim localIP As System.Net.IPAddress = bestRouteItem.GetInterface(remoteIP)
+        Dim nextHopIPAddress As IPAddress = System.Net.IPAddress.Parse(bestRouteItem.NextHop)
         Log.Information("remoteIP=" & remoteIP.ToString())
         Log.Information("localIp=" & Convert.ToString(localIP))
-        ret = localIP
 
-        Return ret
+        Return localIP
     End Function
 
     ''' <summary>
